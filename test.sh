@@ -1,0 +1,8 @@
+#!/usr/bin/env bash
+# Builds the program, its stand-ins and the tests, then runs the tests under Mono and Xvfb.
+set -e
+cd "$(dirname "$0")"
+dotnet build tests/Landador.Tests.vbproj -c Release -nologo -v q
+runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
+cd tests/bin/Release/net48
+MONO_IOMAP=all xvfb-run -a mono "$runner" Landador.Tests.dll -parallel none "$@"
