@@ -59,7 +59,7 @@ Public Class MyImageList
 		' The application's own icon comes from AssemblyVersion, not from Icons.
 		Me.AddIcon("IconaModnet", AssemblyVersion.Icon)
 		' Shares the yellow square with Indefinito.
-		Me.AddIcon("LastKnownValue", Icons.Quadrato_Giallo)
+		Me.AddIcon("LastKnowValue", Icons.Quadrato_Giallo)
 	End Sub
 
 End Class

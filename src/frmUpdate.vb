@@ -22,7 +22,7 @@ Public Class frmUpdate
     Private Sub mHttp_CommandCompleted(ByVal sender As Object, ByVal e As CommandCompletedEventArgs) Handles mHttp.CommandCompleted
         Try
             Dim strm As IO.MemoryStream = New IO.MemoryStream(System.Text.Encoding.UTF8.GetBytes(e.Result))
-            mAppVer = Update.ApplicationUpdate.Restore(strm)
+            mAppVer = ApplicationUpdate.Restore(strm)
             strm.Close()
             strm.Dispose()
         Catch ex As Exception

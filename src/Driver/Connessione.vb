@@ -364,7 +364,7 @@ Namespace Driver
                             ' Byte 1 of a TCP or UDP frame is overwritten with a fresh counter.
                             ' The resent request then carries the value CurrentTCPCounter reports
                             ' when its reply is checked.
-                            If Me.mTipoConnessione = Connessione.TipiConnessione.ConnTCP Or Me.mTipoConnessione = Connessione.TipiConnessione.ConnUDP Then Me.mBytComando(1) = Me.contatore_TCPIP
+                            If Me.mTipoConnessione = TipiConnessione.ConnTCP Or Me.mTipoConnessione = TipiConnessione.ConnUDP Then Me.mBytComando(1) = Me.contatore_TCPIP
                             Me.mConn.SendAndReceive(Me.mBytComando)
                             dataLog(mBytComando, True, Me.mIsASCII)
                         End If
@@ -828,12 +828,12 @@ Namespace Driver
 
                     ' After an error reply, and on the first serial command since mResetCOM starts
                     ' True, stale input is flushed so it is not read as the next reply.
-                    If Me.mResetCOM AndAlso Me.mTipoConnessione = Connessione.TipiConnessione.ConnCOM Then
+                    If Me.mResetCOM AndAlso Me.mTipoConnessione = TipiConnessione.ConnCOM Then
                         DirectCast(Me.mConn, COM2).ClearInputBuffer()
                         Me.mResetCOM = False
                     End If
 
-                    If Me.mTipoConnessione = Connessione.TipiConnessione.ConnTCP Then
+                    If Me.mTipoConnessione = TipiConnessione.ConnTCP Then
                         ' The pending write is restored (Scrivi back to True) so it is sent again
                         ' after the reconnect. Returning False ends the device loop in polling,
                         ' and mConn_Connected starts polling again.
@@ -1390,7 +1390,7 @@ Namespace Driver
 
         End Sub
         'metodi per la programmazione in RunTime
-        Public Function AggiungiDispositivo(ByVal Nome As String, ByVal Indirizzo As Integer, ByVal Retries As Integer, ByVal Timeout As Integer, ByVal WatchTime As Integer, ByVal MaxByteData As Integer, ByVal Attivo As Boolean, ByVal Descrizione As String, ByVal SwapByte As Boolean, ByVal SwapWord As Boolean, ByVal SwapDword As Boolean) As Dispositivo
+        Public Overloads Function AggiungiDispositivo(ByVal Nome As String, ByVal Indirizzo As Integer, ByVal Retries As Integer, ByVal Timeout As Integer, ByVal WatchTime As Integer, ByVal MaxByteData As Integer, ByVal Attivo As Boolean, ByVal Descrizione As String, ByVal SwapByte As Boolean, ByVal SwapWord As Boolean, ByVal SwapDword As Boolean) As Dispositivo
             Try
                 Dim d As New Dispositivo
                 If Me.IsPresent(Nome) Then
