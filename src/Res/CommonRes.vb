@@ -1,0 +1,93 @@
+Namespace Res
+	'''<summary>
+	'''  Classe di risorse fortemente tipizzata per la ricerca di stringhe, immagini e icone.
+	'''</summary>
+	<Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+	Friend Class CommonRes
+
+		Private Shared resourceMan As Global.System.Resources.ResourceManager
+
+		Private Shared resourceCulture As Global.System.Globalization.CultureInfo
+
+		Friend Sub New()
+			MyBase.New()
+		End Sub
+
+		'''<summary>
+		'''  Restituisce l'istanza di ResourceManager nella cache utilizzata da questa classe.
+		'''</summary>
+		<Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
+		Friend Shared ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+			Get
+				If Object.ReferenceEquals(resourceMan, Nothing) Then
+					Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("Landador.Res.CommonRes", GetType(CommonRes).Assembly)
+					resourceMan = temp
+				End If
+				Return resourceMan
+			End Get
+		End Property
+
+		'''<summary>
+		'''  Esegue l'override della proprietà CurrentUICulture del thread corrente per tutte le
+		'''  ricerche di risorse eseguite utilizzando questa classe di risorse fortemente tipizzata.
+		'''</summary>
+		<Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
+		Friend Shared Property Culture() As Global.System.Globalization.CultureInfo
+			Get
+				Return resourceCulture
+			End Get
+			Set
+				resourceCulture = value
+			End Set
+		End Property
+
+		Friend Shared ReadOnly Property CompanyName() As String
+			Get
+				Return ResourceManager.GetString("CompanyName", resourceCulture)
+			End Get
+		End Property
+
+		Friend Shared ReadOnly Property OPCServerIOFileName() As String
+			Get
+				Return ResourceManager.GetString("OPCServerIOFileName", resourceCulture)
+			End Get
+		End Property
+
+		Friend Shared ReadOnly Property CompanyWEB() As String
+			Get
+				Return ResourceManager.GetString("CompanyWEB", resourceCulture)
+			End Get
+		End Property
+
+		Friend Shared ReadOnly Property CompanyEmail() As String
+			Get
+				Return ResourceManager.GetString("CompanyEmail", resourceCulture)
+			End Get
+		End Property
+
+		Friend Shared ReadOnly Property Info() As String
+			Get
+				Return ResourceManager.GetString("Info", resourceCulture)
+			End Get
+		End Property
+
+		Friend Shared ReadOnly Property LogoAboutModnet() As Global.System.Drawing.Bitmap
+			Get
+				Return CType(ResourceManager.GetObject("LogoAboutModnet", resourceCulture), Global.System.Drawing.Bitmap)
+			End Get
+		End Property
+
+		Friend Shared ReadOnly Property IconModnet() As Global.System.Drawing.Icon
+			Get
+				Return CType(ResourceManager.GetObject("IconModnet", resourceCulture), Global.System.Drawing.Icon)
+			End Get
+		End Property
+
+		Friend Shared ReadOnly Property IconZNET() As Global.System.Drawing.Icon
+			Get
+				Return CType(ResourceManager.GetObject("IconZNET", resourceCulture), Global.System.Drawing.Icon)
+			End Get
+		End Property
+
+	End Class
+End Namespace

@@ -1,0 +1,69 @@
+Namespace Testi
+	'''<summary>
+	'''  Classe di risorse fortemente tipizzata per la ricerca di stringhe localizzate e così via.
+	'''</summary>
+	<Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+	Friend Class TestiComuni
+
+		Private Shared resourceMan As Global.System.Resources.ResourceManager
+
+		Private Shared resourceCulture As Global.System.Globalization.CultureInfo
+
+		Friend Sub New()
+			MyBase.New()
+		End Sub
+
+		'''<summary>
+		'''  Restituisce l'istanza di ResourceManager nella cache utilizzata da questa classe.
+		'''</summary>
+		<Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
+		Friend Shared ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+			Get
+				If Object.ReferenceEquals(resourceMan, Nothing) Then
+					Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("Landador.Testi.TestiComuni", GetType(TestiComuni).Assembly)
+					resourceMan = temp
+				End If
+				Return resourceMan
+			End Get
+		End Property
+
+		'''<summary>
+		'''  Esegue l'override della proprietà CurrentUICulture del thread corrente per tutte le
+		'''  ricerche di risorse eseguite utilizzando questa classe di risorse fortemente tipizzata.
+		'''</summary>
+		<Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
+		Friend Shared Property Culture() As Global.System.Globalization.CultureInfo
+			Get
+				Return resourceCulture
+			End Get
+			Set
+				resourceCulture = value
+			End Set
+		End Property
+
+		Friend Shared ReadOnly Property Data() As String
+			Get
+				Return ResourceManager.GetString("Data", resourceCulture)
+			End Get
+		End Property
+
+		Friend Shared ReadOnly Property Ora() As String
+			Get
+				Return ResourceManager.GetString("Ora", resourceCulture)
+			End Get
+		End Property
+
+		Friend Shared ReadOnly Property Progetto() As String
+			Get
+				Return ResourceManager.GetString("Progetto", resourceCulture)
+			End Get
+		End Property
+
+		Friend Shared ReadOnly Property ProgettoModificato() As String
+			Get
+				Return ResourceManager.GetString("ProgettoModificato", resourceCulture)
+			End Get
+		End Property
+
+	End Class
+End Namespace
