@@ -30,6 +30,7 @@ Module OPC
 
 #Region " Interface "
     'external functions used
+#If Not MONO Then
     Public Declare Function WTOPCsvrRevision Lib "WtOPCSvr" Alias "_WTOPCsvrRevision@0" () As Short
 
     ' Must be called before calling other functions    
@@ -91,30 +92,41 @@ Module OPC
                 ByVal Limit As Single, ByVal Severity As Integer, ByVal Enabled As Integer) As Integer
     Public Declare Function GetItemLevelAlarm Lib "WtOPCSvr" Alias "_GetItemLevelAlarm@20" (ByVal TagHandle As Integer, ByVal LevelID As Integer, _
                 ByRef Limit As Single, ByRef Severity As Integer, ByRef Enabled As Integer) As Integer
+#End If
     ' Callbacks
     Public Delegate Sub WriteDelegate(ByVal Itemhandle As Integer, ByRef newValue As Object, ByRef DeviceError As Integer)
+#If Not MONO Then
     Public Declare Function EnableWriteNotification _
        Lib "WtOPCSvr" Alias "_EnableWriteNotification@8" (ByVal Callback As WriteDelegate, ByVal ConvertToNative As Integer) As Integer
+#End If
 
     Public Delegate Sub UnknownItemDelegate(ByVal Path As String, ByVal Item As String)
+#If Not MONO Then
     Public Declare Function EnableUnknownItemNotification _
       Lib "WtOPCSvr" Alias "_EnableUnknownItemNotification@4" (ByVal Callback As UnknownItemDelegate) As Integer
+#End If
 
     Public Delegate Sub ItemRemovedDelegate(ByVal Itemhandle As Integer, ByVal PathName As String, ByVal ItemName As String)
+#If Not MONO Then
     Public Declare Function EnableItemRemovalNotification _
                                   Lib "WtOPCSvr" Alias "_EnableItemRemovalNotification@4" (ByVal Callback As ItemRemovedDelegate) As Integer
+#End If
 
     Public Delegate Sub DisconnectDelegate(ByVal nConnects As Integer)
+#If Not MONO Then
     Public Declare Function EnableDisconnectNotification _
       Lib "WtOPCSvr" Alias "_EnableDisconnectNotification@4" (ByVal Callback As DisconnectDelegate) As Integer
+#End If
 
 
     'Device read request
     Public Delegate Sub DeviceReadDelegate(ByVal TagHandle As Integer, ByRef newValue As Object, _
                                            ByRef Quality As Short, ByRef Timestamp As Date)
 
+#If Not MONO Then
     Public Declare Function EnableDeviceRead _
        Lib "WtOPCSvr" Alias "_EnableDeviceRead@4" (ByVal Callback As DeviceReadDelegate) As Integer
+#End If
 #End Region
 
 #Region " Struct "
