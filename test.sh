@@ -2,7 +2,11 @@
 # Builds the program, its stand-ins and the tests, then runs the tests under Mono and Xvfb.
 set -e
 cd "$(dirname "$0")"
+dotnet build stubs/ModbusDevice/ModbusDevice.vbproj -c Release -nologo -v q
 dotnet build tests/Landador.Tests.vbproj -c Release -nologo -v q
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
 cd tests/bin/Release/net48
-MONO_IOMAP=all xvfb-run -a mono "$runner" Landador.Tests.dll -parallel none "$@"
+# The tests start the program: its settings go to a folder of their own, its OPC clients to a
+# port of their own.
+export XDG_CONFIG_HOME=$(mktemp -d) WTOPCSVR_PORT=${WTOPCSVR_PORT:-17700}
+MONO_IOMAP=all xvfb-run -a mono "$runner" Landador.Tests.dll -parallel none -noshadow -appdomains denied "$@"

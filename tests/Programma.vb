@@ -7,9 +7,13 @@ Imports Landador.Finestre
 ''' among the open forms and answered from the test.
 ''' </summary>
 Public Class Programma
+	Implements IDisposable
+
+	Private mThread As Thread
 
 	Public Sub New()
 		Dim t As New Thread(Sub() modMain.Main())
+		mThread = t
 		t.SetApartmentState(ApartmentState.STA)
 		t.IsBackground = True
 		t.Start()
@@ -18,7 +22,17 @@ Public Class Programma
 			If Now > fine Then Throw New TimeoutException("the main window did not open")
 			Thread.Sleep(100)
 		Loop
-		Attendi(Function() modMain.FormMain.Visible)
+		Attendi(Function() modMain.FormMain.Visible AndAlso modMain.FormMain.Text.Length > 0)
+	End Sub
+
+	''' <summary>Ends the program through File > Exit, with the driver stopped and nothing to save.</summary>
+	Public Sub Dispose() Implements IDisposable.Dispose
+		Esegui(Sub()
+				   If modMain.DriverAvviato Then Form.msStop_Click(Nothing, Nothing)
+				   modMain.ResetModificato()
+				   Form.msFileEsci.PerformClick()
+			   End Sub)
+		mThread.Join(20000)
 	End Sub
 
 	Public ReadOnly Property Form() As frmMain
@@ -87,4 +101,43 @@ End Class
 <CollectionDefinition("Programma")>
 Public Class CollezioneProgramma
 	Implements ICollectionFixture(Of Programma)
+End Class
+
+''' <summary>A client of the OPC stand-in's loopback protocol (port WTOPCSVR_PORT).</summary>
+Public Class ClienteOPC
+	Implements IDisposable
+
+	Private mClient As Net.Sockets.TcpClient
+	Private mLettore As IO.StreamReader
+	Private mScrittore As IO.StreamWriter
+
+	Public Sub New()
+		mClient = New Net.Sockets.TcpClient("127.0.0.1", CInt(Environment.GetEnvironmentVariable("WTOPCSVR_PORT")))
+		mClient.ReceiveTimeout = 10000
+		mLettore = New IO.StreamReader(mClient.GetStream)
+		mScrittore = New IO.StreamWriter(mClient.GetStream) With {.AutoFlush = True, .NewLine = vbLf}
+	End Sub
+
+	''' <summary>Sends one command; returns its reply line (for list, the lines before "end").</summary>
+	Public Function Comando(ByVal testo As String) As String
+		mScrittore.WriteLine(testo)
+		If Not testo.StartsWith("list") Then Return mLettore.ReadLine()
+		Dim righe As New List(Of String)
+		Do
+			Dim r As String = mLettore.ReadLine()
+			If r Is Nothing OrElse r = "end" Then Exit Do
+			righe.Add(r)
+		Loop
+		Return String.Join(vbLf, righe)
+	End Function
+
+	''' <summary>The value and quality of a tag as the list shows them.</summary>
+	Public Function Tag(ByVal nome As String) As String()
+		Dim r() As String = Comando("read " & nome).Split(ControlChars.Tab)
+		Return New String() {r(1), r(2)}
+	End Function
+
+	Public Sub Dispose() Implements IDisposable.Dispose
+		mClient.Close()
+	End Sub
 End Class

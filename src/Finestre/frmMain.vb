@@ -1040,7 +1040,7 @@ Public Class frmMain
     ' The application exits at once only with no OPC clients and the driver stopped. Otherwise
     ' closing is cancelled and a timer finishes the job.
     If (OPC.NumbrClientConnections = 0) AndAlso Not DriverAvviato Then
-      Application.Exit()
+      esci()
     Else
       e.Cancel = True
       ' Assigning the WithEvents field hooks TimerChiusura_Tick to the new timer.
@@ -1060,6 +1060,17 @@ Public Class frmMain
       mTimerChiusura.Start()
     End If
   End Sub
+  Private mInUscita As Boolean
+
+  ' Mono's Application.Exit raises Closing on this form again, whose handler calls it again: unlike
+  ' .NET, it has no guard of its own against that re-entry.
+  Private Sub esci()
+    If mInUscita Then Return
+    mInUscita = True
+    Application.Exit()
+    mInUscita = False
+  End Sub
+
   Private Sub TimerChiusura_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimerChiusura.Tick
     ' Stopped first so the tick runs only once, even while the message box is open.
     mTimerChiusura.Stop()
@@ -1068,12 +1079,12 @@ Public Class frmMain
       ' Chiusura is still set, so the user decides whether to exit anyway. On No the form stays
       ' open and the flag is cleared.
       If MsgBox(My.Resources.TestiCommon.strOPC1, MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.YesNo, My.Resources.TestiCommon.strOPCServer3) = vbYes Then
-        Application.Exit()
+        esci()
       End If
       modMain.Chiusura = False
 
     Else
-      Application.Exit()
+      esci()
     End If
 
   End Sub
