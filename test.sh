@@ -7,6 +7,8 @@ dotnet build tests/Landador.Tests.vbproj -c Release -nologo -v q
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
 cd tests/bin/Release/net48
 # The tests start the program: its settings go to a folder of their own, its OPC clients to a
-# port of their own.
-export XDG_CONFIG_HOME=$(mktemp -d) WTOPCSVR_PORT=${WTOPCSVR_PORT:-17700}
+# port of their own, and its single-instance pipe to a temporary folder of its own, so that a
+# program running beside the tests is not taken for the first instance.
+export XDG_CONFIG_HOME=$(mktemp -d) WTOPCSVR_PORT=${WTOPCSVR_PORT:-$((20000 + RANDOM % 20000))}
+export TMPDIR=$(mktemp -d)
 MONO_IOMAP=all xvfb-run -a mono "$runner" Landador.Tests.dll -parallel none -noshadow -appdomains denied "$@"

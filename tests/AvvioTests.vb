@@ -43,6 +43,7 @@ Public Class AvvioTests
 
 	<Fact>
 	Public Sub AProjectOpensFromTheRecentFilesMenuAndIsSavedBack()
+		p.Nuovo()
 		Dim file As String = Path.Combine(Path.GetTempPath(), "avvio" & System.Guid.NewGuid.ToString("N") & AssemblyVersion.ProjectExtension)
 		IO.File.WriteAllText(file, String.Join(vbLf,
 			"[General]", "Version=2.8.0.0", "AppName=OPC Server IO", "NumConn=1",

@@ -35,6 +35,15 @@ Public Class Programma
 		mThread.Join(20000)
 	End Sub
 
+	''' <summary>Leaves the program as a test needs it: driver stopped, a new empty project.</summary>
+	Public Sub Nuovo()
+		Esegui(Sub()
+				   If modMain.DriverAvviato Then Form.msStop_Click(Nothing, Nothing)
+				   modMain.ResetModificato()
+				   Form.msFileNuovo.PerformClick()
+			   End Sub)
+	End Sub
+
 	Public ReadOnly Property Form() As frmMain
 		Get
 			Return modMain.FormMain

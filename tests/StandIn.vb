@@ -51,3 +51,14 @@ Public Class StandIn
 		mProcesso.WaitForExit(5000)
 	End Sub
 End Class
+
+Public Module Porte
+	''' <summary>A loopback TCP port that is free now (for a stand-in to listen on).</summary>
+	Public Function PortaLibera() As Integer
+		Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+		l.Start()
+		Dim porta As Integer = DirectCast(l.LocalEndpoint, Net.IPEndPoint).Port
+		l.Stop()
+		Return porta
+	End Function
+End Module
