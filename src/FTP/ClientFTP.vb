@@ -43,7 +43,7 @@ Namespace FTP
 
 #Region " Proprietà "
 		''' <summary>
-		''' Host name or address, optionally followed by ":port" (default 21).
+		''' Host name or address; the server listens on port 21.
 		''' </summary>
 		Public Property RemoteHost() As String
 			Get
@@ -93,14 +93,7 @@ Namespace FTP
 		Public Sub Login()
 			Try
 				closeSockets()
-				Dim host As String = mRemoteHost
-				Dim port As Integer = DefaultPort
-				Dim i As Integer = host.LastIndexOf(":"c)
-				If i > 0 AndAlso host.IndexOf(":"c) = i Then
-					port = Integer.Parse(host.Substring(i + 1))
-					host = host.Substring(0, i)
-				End If
-				Dim s As Socket = connectSocket(host, port, True)
+				Dim s As Socket = connectSocket(mRemoteHost, DefaultPort, True)
 				mStream = New NetworkStream(s, False)
 				mReader = New StreamReader(mStream, mEncoding)
 
