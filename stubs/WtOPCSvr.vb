@@ -112,7 +112,7 @@ Partial Module OPC
 			Dim t As New TagOPC
 			t.Handle = mUltimoHandle
 			t.Nome = name
-			t.Valore = value
+			t.Valore = Variante(value)
 			t.Qualita = initialQuality
 			t.Scrivibile = isWritable <> 0
 			mTag.Add(t.Handle, t)
@@ -124,7 +124,7 @@ Partial Module OPC
 		SyncLock mTag
 			Dim t As TagOPC = Nothing
 			If Not mTag.TryGetValue(tagHandle, t) Then Return 0
-			t.Valore = value
+			t.Valore = Variante(value)
 			t.Qualita = quality
 			Return 1
 		End SyncLock
@@ -182,6 +182,12 @@ Partial Module OPC
 	Public Function EnableDisconnectNotification(ByVal Callback As DisconnectDelegate) As Integer
 		mDisconnectCallback = Callback
 		Return 1
+	End Function
+
+	' An enumeration value travels as its number, as it does in a VARIANT.
+	Private Function Variante(ByVal value As Object) As Object
+		If TypeOf value Is [Enum] Then Return Convert.ChangeType(value, [Enum].GetUnderlyingType(value.GetType()))
+		Return value
 	End Function
 
 	' Call with mTag locked.

@@ -305,11 +305,11 @@ Namespace Driver
                             scriviDownloadFile(Dispositivo.DownloadErrorEnum.DownloadError)
                         Else
                             Me.ImpostaStato(modDefinizioni.StatoEnum.Errore)
-                            ' WatchTime is in seconds, so 30 gives a 30000 ms wait before
-                            ' tmrErrore calls Connetti again.
-                            tmrErrore.Interval = WatchTime * DelayMax
-                            tmrErrore.Start()
                         End If
+                        ' WatchTime is in seconds, so 30 gives a 30000 ms wait before
+                        ' tmrErrore calls Connetti again.
+                        tmrErrore.Interval = WatchTime * DelayMax
+                        tmrErrore.Start()
 
                     End If
 
@@ -1161,7 +1161,7 @@ Namespace Driver
                                 record &= sep & BitConverter.ToInt32(f(i).Bytes, 6 + 4 * j).ToString
                             Next
                             ' other fields
-                            For j = 12 To f(i).Length - 1
+                            For j = 11 To f(i).Length - 1
                                 record &= sep & f(i)(j).ToString
                             Next j
                             stringaFile.AppendLine(record)

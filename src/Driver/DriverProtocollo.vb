@@ -691,13 +691,13 @@ Public Module DriverProtocollo
         bytStringa(offset + 3) = 6
         ' file
         temp = BitConverter.GetBytes(CType(files(startIndex).File, Short))
-        ' File, record and length are cast to Short, so values above 32767 throw
-        ' OverflowException.
+        ' File and length are cast to Short, so values above 32767 throw OverflowException. The
+        ' record is cast to UShort, as record numbers run up to 65535.
         Array.Reverse(temp)
         temp.CopyTo(bytStringa, offset + 4)
 
         'indirizzo
-        temp = BitConverter.GetBytes(CType(files(startIndex).Record, Short))
+        temp = BitConverter.GetBytes(CType(files(startIndex).Record, UShort))
         Array.Reverse(temp)
         temp.CopyTo(bytStringa, offset + 6)
         'numero elementi
