@@ -46,6 +46,11 @@ Public Class StandIn
 		mProcesso.StandardInput.Flush()
 	End Sub
 
+	''' <summary>Stops the process (SIGSTOP): its connections stay open and it answers nothing.</summary>
+	Public Sub Sospendi()
+		Process.Start("kill", "-STOP " & mProcesso.Id).WaitForExit()
+	End Sub
+
 	Public Sub Dispose() Implements IDisposable.Dispose
 		If Not mProcesso.HasExited Then mProcesso.Kill()
 		mProcesso.WaitForExit(5000)
