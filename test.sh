@@ -11,4 +11,5 @@ cd tests/bin/Release/net48
 # program running beside the tests is not taken for the first instance.
 export XDG_CONFIG_HOME=$(mktemp -d) WTOPCSVR_PORT=${WTOPCSVR_PORT:-$((20000 + RANDOM % 20000))}
 export TMPDIR=$(mktemp -d)
-MONO_IOMAP=all xvfb-run -a mono "$runner" Landador.Tests.dll -parallel none -noshadow -appdomains denied "$@"
+# The serial tests open socat ptys as COMn here: the pty shim answers their modem-control calls.
+MONO_IOMAP=all xvfb-run -a env LD_PRELOAD="$PWD/libptyshim.so" mono "$runner" Landador.Tests.dll -parallel none -noshadow -appdomains denied "$@"

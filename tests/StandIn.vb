@@ -8,7 +8,7 @@ Public Class StandIn
 	Private ReadOnly mRighe As New List(Of String)
 
 	Public Sub New(ByVal argomenti As String)
-		Dim exe As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory,
+		Dim exe As String = IO.Path.GetFullPath(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(StandIn).Assembly.Location),
 			"..", "..", "..", "..", "stubs", "ModbusDevice", "bin", "Release", "net48", "ModbusDevice.exe"))
 		Dim psi As New ProcessStartInfo("mono", """" & exe & """ " & argomenti) With {
 			.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardInput = True}

@@ -41,6 +41,12 @@ Namespace DriverIO
 			End Set
 		End Property
 
+		Protected Overrides ReadOnly Property RaisesUnsolicited() As Boolean
+			Get
+				Return True
+			End Get
+		End Property
+
 		''' <summary>
 		''' Drops what has been received and not yet delivered.
 		''' </summary>

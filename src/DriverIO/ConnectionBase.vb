@@ -67,6 +67,16 @@ Namespace DriverIO
 		End Property
 
 		''' <summary>
+		''' True raises DataReceived also for a reply that arrives while none is awaited, as on a
+		''' serial line, where a modem reports a dropped line (NO CARRIER) by itself.
+		''' </summary>
+		Protected Overridable ReadOnly Property RaisesUnsolicited() As Boolean
+			Get
+				Return False
+			End Get
+		End Property
+
+		''' <summary>
 		''' Opens the link on the reader thread; Connected or Error follows. Does nothing while
 		''' a session is already open or opening.
 		''' </summary>
@@ -244,7 +254,7 @@ Namespace DriverIO
 			SyncLock mLock
 				' A reply that began before the last send or clear is late data: dropped.
 				If session <> mSession OrElse requestId <> mRequestId Then Return
-				If mWaiting Then
+				If mWaiting OrElse RaisesUnsolicited Then
 					disarm()
 					post(session, EventKind.DataReceived, New DataEventArgs(reply))
 				Else

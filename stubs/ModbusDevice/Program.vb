@@ -335,8 +335,10 @@ Public Module Program
 				Thread.Sleep(200)
 				Continue Do
 			End Try
+			' A new line finds the modem reset: command mode, echo on, no partial command.
 			mDati = Not mModem
 			mEco = True
+			mRiga.Clear()
 			Dim lettore As New Thread(AddressOf Leggi)
 			lettore.IsBackground = True
 			lettore.Start()
@@ -449,35 +451,58 @@ Public Module Program
 	Private mRiga As New StringBuilder
 
 	''' <summary>
-	''' Command mode: echo, collect a line up to CR, answer it.
+	''' Command mode: echo, collect a line up to CR, answer it. As a modem does, the line is taken
+	''' from "AT" on (what comes before is ignored); its commands are a letter and digits each,
+	''' and D dials the rest of the line.
 	''' </summary>
 	Private Sub ComandoModem(ByVal b As Byte)
 		If mEco Then Scrivi(New Byte() {b})
 		If b = 13 Then
-			Dim riga As String = mRiga.ToString.Trim.ToUpper
+			Dim riga As String = mRiga.ToString.ToUpper
 			mRiga.Clear()
-			If riga.Length = 0 Then Return
+			Dim inizio As Integer = riga.IndexOf("AT")
+			If inizio < 0 Then Return
+			riga = riga.Substring(inizio).Trim
 			Stampa("modem <= " & riga)
-			If Not riga.StartsWith("AT") Then
-				RispostaModem("ERROR")
-			ElseIf riga.StartsWith("ATD") Then
-				Thread.Sleep(300)
-				Select Case mDial
-					Case "noanswer" : RispostaModem("NO ANSWER")
-					Case "busy" : RispostaModem("BUSY")
-					Case "nodialtone" : RispostaModem("NO DIALTONE")
-					Case Else
-						RispostaModem("CONNECT 9600")
-						mDati = True
-				End Select
-			Else
-				If riga.Contains("E0") Then mEco = False
-				If riga.Contains("E1") Then mEco = True
-				RispostaModem("OK")
-			End If
+			Dim i As Integer = 2
+			While i < riga.Length
+				Dim c As Char = riga(i)
+				i += 1
+				If c = "D"c Then
+					Componi()
+					Return
+				End If
+				Dim n As String = String.Empty
+				While i < riga.Length AndAlso Char.IsDigit(riga(i))
+					n &= riga(i)
+					i += 1
+				End While
+				If c = "E"c Then mEco = (n = "1")
+				If c = "Z"c Then mEco = True
+			End While
+			RispostaModem("OK")
 		ElseIf b <> 10 Then
 			mRiga.Append(ChrW(b))
 		End If
+	End Sub
+
+	''' <summary>
+	''' The outcome of a dial, after a while; CONNECT puts the line in data mode.
+	''' </summary>
+	Private Sub Componi()
+		Thread.Sleep(300)
+		' The line feed that followed the dial's CR belongs to the command, not to the data.
+		SyncLock mCoda
+			If mCoda.Count > 0 AndAlso mCoda.Peek = 10 Then mCoda.Dequeue()
+		End SyncLock
+		Select Case mDial
+			Case "noanswer" : RispostaModem("NO ANSWER")
+			Case "busy" : RispostaModem("BUSY")
+			Case "nodialtone" : RispostaModem("NO DIALTONE")
+			Case Else
+				RispostaModem("CONNECT 9600")
+				mDati = True
+		End Select
 	End Sub
 
 	Private Sub RispostaModem(ByVal testo As String)
