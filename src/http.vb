@@ -163,7 +163,13 @@ Public Class Http
             Dim args(1) As Object
             args(0) = Me
             args(1) = e
-            Target.BeginInvoke(CType(CommandCompletedEvent, [Delegate]), args)
+            ' A request cancelled while its answer was being read still ends here; the closed
+            ' dialog has no window any more (Mono), and throwing on this thread would end the
+            ' program: nobody is left to receive the result.
+            Try
+                Target.BeginInvoke(CType(CommandCompletedEvent, [Delegate]), args)
+            Catch ex As InvalidOperationException
+            End Try
         End If
     End Sub
 

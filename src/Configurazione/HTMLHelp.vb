@@ -23,7 +23,9 @@ Namespace Configurazione
 			If String.IsNullOrEmpty(topic) Then
 				Help.ShowHelp(owner, mFileChm)
 			Else
-				Help.ShowHelp(owner, mFileChm, HelpNavigator.Topic, topic)
+				' The keyword form opens the topic as HelpNavigator.Topic does; Mono's
+				' ShowHelp with a HelpNavigator is an empty stub.
+				Help.ShowHelp(owner, mFileChm, topic)
 			End If
 		End Sub
 
