@@ -19,8 +19,9 @@
 '   quit                  "bye", then the connection is closed
 ' A failing command answers one line "error <reason>": unknown command, missing item, missing value,
 ' unknown item, read-only item, bad type, or the write callback's device error number.
-' RequestDisconnect sends "disconnect" to every client and closes it. A connected client counts in
-' NumbrClientConnections; when it leaves, the disconnect callback runs with the number still connected.
+' RequestDisconnect sends "disconnect" to every client, which leaves (quit, or closing) when it will. A
+' connected client counts in NumbrClientConnections; when it leaves, the disconnect callback runs with the
+' number still connected.
 ' Callbacks and commands run on the thread that called InitWTOPCsvr (the UI thread), through its
 ' SynchronizationContext.
 Imports System.Globalization
@@ -89,7 +90,7 @@ Partial Module OPC
 			mListener.Stop()
 			mListener = Nothing
 		End If
-		ChiudiClient(Nothing)
+		ChiudiClient()
 		Return 0
 	End Function
 
@@ -212,22 +213,26 @@ Partial Module OPC
 	End Function
 
 	''' <summary>
-	''' Asks every connected client to leave: it is sent "disconnect" and closed.
+	''' Asks every connected client to leave: it is sent "disconnect". The client decides: it stays
+	''' connected, and counted, until it quits or closes the connection.
 	''' </summary>
 	Public Sub RequestDisconnect()
-		ChiudiClient("disconnect")
-	End Sub
-
-	Private Sub ChiudiClient(ByVal messaggio As String)
-		Dim elenco() As ClientOPC
-		SyncLock mClient
-			elenco = mClient.ToArray()
-		End SyncLock
-		For Each c As ClientOPC In elenco
+		For Each c As ClientOPC In Elenco()
 			Try
-				If messaggio IsNot Nothing Then Scrivi(c, messaggio)
+				Scrivi(c, "disconnect")
 			Catch ex As Exception
 			End Try
+		Next
+	End Sub
+
+	Private Function Elenco() As ClientOPC()
+		SyncLock mClient
+			Return mClient.ToArray()
+		End SyncLock
+	End Function
+
+	Private Sub ChiudiClient()
+		For Each c As ClientOPC In Elenco()
 			c.Socket.Close()
 		Next
 	End Sub

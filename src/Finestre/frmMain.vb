@@ -1009,6 +1009,8 @@ Public Class frmMain
   End Sub
 
   Private Sub frm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    ' Raised again by esci()'s Application.Exit (Mono): the exit was decided here already.
+    If mInUscita Then Exit Sub
     If modMain.IsModificato Then
       Select Case MsgBox(My.Resources.TestiCommon.strModifiche, _
                          MsgBoxStyle.Information Or MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore, _
@@ -1063,10 +1065,15 @@ Public Class frmMain
   Private mInUscita As Boolean
 
   ' Mono's Application.Exit raises Closing on this form again, whose handler calls it again: unlike
-  ' .NET, it has no guard of its own against that re-entry.
+  ' .NET, it has no guard of its own against that re-entry. The re-entered handler leaves at once, so it
+  ' neither asks to save a second time nor, with OPC clients still connected, cancels an exit the user
+  ' has confirmed.
   Private Sub esci()
     If mInUscita Then Return
     mInUscita = True
+    ' Mono's NotifyIcon does not join the form's components, so the form does not dispose it: left to
+    ' the finalizer, it leaves a system tray off the UI thread and the process hangs at its end.
+    NI.Dispose()
     Application.Exit()
     mInUscita = False
   End Sub
@@ -1480,6 +1487,7 @@ Public Class frmMain
             End If
           Next
           If Not presente Then
+            OPC.RemoveOPCItem(tmpVar)
             oDev.Variabili.RemoveAt(i)
           End If
         Next
