@@ -328,6 +328,9 @@ Public Class frmConnessioni
             .Parità = cmbParità.SelectedIndex()
             .PortaCOM = Integer.Parse(cmbPortaCOM.Text)
             .Descrizione = txtDescrizione.Text
+            .ModemEnabled = chkModemEnabled.Checked
+            .ModemTimeout = txtModemMaxTime.Value
+            .ModemTelephon = txtModemTelephon.Text
             ' New links always start with a ReadIntervalTimeout of 5.
             .ReadIntervalTimeout = 5
         End With

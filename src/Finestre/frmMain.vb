@@ -804,8 +804,9 @@ Public Class frmMain
       n = TV.GetNodeAt(TV.PointToClient(pt).X, TV.PointToClient(pt).Y)
       If n IsNot Nothing AndAlso n.GetType Is GetType(Dispositivo) Then
         ' Bit 8 of KeyState is the Ctrl key. Ctrl copies, otherwise the variables are moved. Only
-        ' device nodes accept a drop.
-        If (e.KeyState And 8) = 8 Then
+        ' device nodes accept a drop. Mono's X11 drag and drop leaves KeyState at 0, so Ctrl is
+        ' also read from ModifierKeys.
+        If (e.KeyState And 8) = 8 OrElse (Control.ModifierKeys And Keys.Control) = Keys.Control Then
           e.Effect = DragDropEffects.Copy
         Else
           e.Effect = DragDropEffects.Move

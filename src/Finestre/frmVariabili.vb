@@ -24,6 +24,10 @@ Public Class frmVariabili
 
         'This call is required by the Windows Form Designer.
         InitializeComponent()
+        ' Mono has no OleDb: the finalizers of the designer's two unused OleDbCommand objects throw
+        ' "OleDb is not implemented" and end the process at a later garbage collection.
+        GC.SuppressFinalize(OleDbCommand1)
+        GC.SuppressFinalize(OleDbCommand2)
 
         'Add any initialization after the InitializeComponent() call
 
@@ -186,6 +190,8 @@ Public Class frmVariabili
                 objDsTipi.TipoDati.AddTipoDatiRow(r.IDTipoDati, r.ElencoTipoDatiRow.Nome)
             End If
         Next
+        ' Mono's binding leaves the refilled list with no row selected, where .NET selects the first.
+        If cmbTipoDati.SelectedIndex = -1 AndAlso cmbTipoDati.Items.Count > 0 Then cmbTipoDati.SelectedIndex = 0
 
         cmbTipoDati_SelectedIndexChanged(Nothing, Nothing)
     End Sub
