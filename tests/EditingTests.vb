@@ -414,32 +414,36 @@ Public Class EditingTests
 		psi.EnvironmentVariables("TMPDIR") = cfg
 		psi.EnvironmentVariables("WTOPCSVR_PORT") = porta.ToString
 		Using pr As Process = Process.Start(psi)
-			Dim fine As DateTime = Now.AddSeconds(30)
-			Dim client As Net.Sockets.TcpClient = Nothing
-			Do Until client IsNot Nothing
-				Try
-					client = New Net.Sockets.TcpClient("127.0.0.1", porta)
-				Catch ex As Net.Sockets.SocketException
-					If Now > fine Then Throw
+			Try
+				Dim fine As DateTime = Now.AddSeconds(30)
+				Dim client As Net.Sockets.TcpClient = Nothing
+				Do Until client IsNot Nothing
+					Try
+						client = New Net.Sockets.TcpClient("127.0.0.1", porta)
+					Catch ex As Net.Sockets.SocketException
+						If Now > fine Then Throw
+						Threading.Thread.Sleep(200)
+					End Try
+				Loop
+				' The last project was loaded and the driver started on its own.
+				Dim w As New IO.StreamWriter(client.GetStream) With {.AutoFlush = True, .NewLine = vbLf}
+				Dim rd As New IO.StreamReader(client.GetStream)
+				client.ReceiveTimeout = 10000
+				Dim tag As String = Nothing
+				Do
+					w.WriteLine("read StartCommunication")
+					tag = rd.ReadLine()
+					If tag.Contains(vbTab & "True" & vbTab) OrElse Now > fine Then Exit Do
 					Threading.Thread.Sleep(200)
-				End Try
-			Loop
-			' The last project was loaded and the driver started on its own.
-			Dim w As New IO.StreamWriter(client.GetStream) With {.AutoFlush = True, .NewLine = vbLf}
-			Dim rd As New IO.StreamReader(client.GetStream)
-			client.ReceiveTimeout = 10000
-			Dim tag As String = Nothing
-			Do
-				w.WriteLine("read StartCommunication")
-				tag = rd.ReadLine()
-				If tag.Contains(vbTab & "True" & vbTab) OrElse Now > fine Then Exit Do
-				Threading.Thread.Sleep(200)
-			Loop
-			Assert.Contains(vbTab & "True" & vbTab, tag)
-			w.WriteLine("read R.Refresh")
-			Assert.StartsWith("R.Refresh" & vbTab, rd.ReadLine())
-			client.Close()
-			Assert.True(pr.WaitForExit(30000))
+				Loop
+				Assert.Contains(vbTab & "True" & vbTab, tag)
+				w.WriteLine("read R.Refresh")
+				Assert.StartsWith("R.Refresh" & vbTab, rd.ReadLine())
+				client.Close()
+				Assert.True(pr.WaitForExit(30000))
+			Finally
+				If Not pr.HasExited Then pr.Kill()
+			End Try
 		End Using
 		Dim letto As Settings = Settings.Restore(file)
 		Assert.True(letto.Avviato)
