@@ -384,6 +384,8 @@ Public Class EditingTests
 				Cerca(Of Button)(f, "OK").PerformClick()
 			End Sub, "ImpostazioniLog")
 		Assert.Equal(Not prima, p.Esegui(Function() modMain.Logger.Impostazioni.MostraIdThread))
+		' The other tests read the log lines without the thread id.
+		p.Esegui(Sub() modMain.Logger.Impostazioni.MostraIdThread = prima)
 
 		' Auto start needs the last project: each switch carries the other.
 		p.Esegui(Sub()
