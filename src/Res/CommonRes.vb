@@ -7,12 +7,6 @@ Namespace Res
 
 		Private Shared resourceMan As Global.System.Resources.ResourceManager
 
-		Private Shared resourceCulture As Global.System.Globalization.CultureInfo
-
-		Friend Sub New()
-			MyBase.New()
-		End Sub
-
 		'''<summary>
 		'''  Restituisce l'istanza di ResourceManager nella cache utilizzata da questa classe.
 		'''</summary>
@@ -27,65 +21,51 @@ Namespace Res
 			End Get
 		End Property
 
-		'''<summary>
-		'''  Esegue l'override della proprietà CurrentUICulture del thread corrente per tutte le
-		'''  ricerche di risorse eseguite utilizzando questa classe di risorse fortemente tipizzata.
-		'''</summary>
-		<Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
-		Friend Shared Property Culture() As Global.System.Globalization.CultureInfo
-			Get
-				Return resourceCulture
-			End Get
-			Set
-				resourceCulture = value
-			End Set
-		End Property
-
 		Friend Shared ReadOnly Property CompanyName() As String
 			Get
-				Return ResourceManager.GetString("CompanyName", resourceCulture)
+				Return ResourceManager.GetString("CompanyName")
 			End Get
 		End Property
 
 		Friend Shared ReadOnly Property OPCServerIOFileName() As String
 			Get
-				Return ResourceManager.GetString("OPCServerIOFileName", resourceCulture)
+				Return ResourceManager.GetString("OPCServerIOFileName")
 			End Get
 		End Property
 
 		Friend Shared ReadOnly Property CompanyWEB() As String
 			Get
-				Return ResourceManager.GetString("CompanyWEB", resourceCulture)
+				Return ResourceManager.GetString("CompanyWEB")
 			End Get
 		End Property
 
 		Friend Shared ReadOnly Property CompanyEmail() As String
 			Get
-				Return ResourceManager.GetString("CompanyEmail", resourceCulture)
+				Return ResourceManager.GetString("CompanyEmail")
 			End Get
 		End Property
 
 		Friend Shared ReadOnly Property Info() As String
 			Get
-				Return ResourceManager.GetString("Info", resourceCulture)
+				Return ResourceManager.GetString("Info")
 			End Get
 		End Property
 
 		Friend Shared ReadOnly Property LogoAboutModnet() As Global.System.Drawing.Bitmap
 			Get
-				Return CType(ResourceManager.GetObject("LogoAboutModnet", resourceCulture), Global.System.Drawing.Bitmap)
+				Return CType(ResourceManager.GetObject("LogoAboutModnet"), Global.System.Drawing.Bitmap)
 			End Get
 		End Property
 
 		Friend Shared ReadOnly Property IconModnet() As Global.System.Drawing.Icon
 			Get
-				Return CType(ResourceManager.GetObject("IconModnet", resourceCulture), Global.System.Drawing.Icon)
+				Return CType(ResourceManager.GetObject("IconModnet"), Global.System.Drawing.Icon)
 			End Get
 		End Property
 
 		Friend Shared ReadOnly Property IconZNET() As Global.System.Drawing.Icon
 			Get
-				Return CType(ResourceManager.GetObject("IconZNET", resourceCulture), Global.System.Drawing.Icon)
+				Return CType(ResourceManager.GetObject("IconZNET"), Global.System.Drawing.Icon)
 			End Get
 		End Property
 

@@ -7,12 +7,6 @@ Namespace Testi
 
 		Private Shared resourceMan As Global.System.Resources.ResourceManager
 
-		Private Shared resourceCulture As Global.System.Globalization.CultureInfo
-
-		Friend Sub New()
-			MyBase.New()
-		End Sub
-
 		'''<summary>
 		'''  Restituisce l'istanza di ResourceManager nella cache utilizzata da questa classe.
 		'''</summary>
@@ -27,41 +21,27 @@ Namespace Testi
 			End Get
 		End Property
 
-		'''<summary>
-		'''  Esegue l'override della proprietà CurrentUICulture del thread corrente per tutte le
-		'''  ricerche di risorse eseguite utilizzando questa classe di risorse fortemente tipizzata.
-		'''</summary>
-		<Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
-		Friend Shared Property Culture() As Global.System.Globalization.CultureInfo
-			Get
-				Return resourceCulture
-			End Get
-			Set
-				resourceCulture = value
-			End Set
-		End Property
-
 		Friend Shared ReadOnly Property Data() As String
 			Get
-				Return ResourceManager.GetString("Data", resourceCulture)
+				Return ResourceManager.GetString("Data")
 			End Get
 		End Property
 
 		Friend Shared ReadOnly Property Ora() As String
 			Get
-				Return ResourceManager.GetString("Ora", resourceCulture)
+				Return ResourceManager.GetString("Ora")
 			End Get
 		End Property
 
 		Friend Shared ReadOnly Property Progetto() As String
 			Get
-				Return ResourceManager.GetString("Progetto", resourceCulture)
+				Return ResourceManager.GetString("Progetto")
 			End Get
 		End Property
 
 		Friend Shared ReadOnly Property ProgettoModificato() As String
 			Get
-				Return ResourceManager.GetString("ProgettoModificato", resourceCulture)
+				Return ResourceManager.GetString("ProgettoModificato")
 			End Get
 		End Property
 

@@ -1,6 +1,3 @@
-Option Strict On
-Option Explicit On
-
 Namespace My.Resources
 
     <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("DMKSoftware.CodeGenerators.Tools.StronglyTypedResourceBuilderEx", "2.7.0.0"),  _
@@ -10,25 +7,6 @@ Namespace My.Resources
 
         Private Shared resourceMan As Global.System.Resources.ResourceManager
 
-        Private Shared _internalSyncObject As Object
-
-        Private Shared resourceCulture As Global.System.Globalization.CultureInfo
-
-        Friend Sub New()
-            MyBase.New()
-        End Sub
-
-        Friend Shared ReadOnly Property InternalSyncObject() As Object
-
-            Get
-                If (OBJECT.ReferenceEquals(_internalSyncObject, Nothing)) Then
-                    Dim objNew As New Object
-                    System.Threading.Interlocked.CompareExchange(_internalSyncObject, objNew, Nothing)
-                End If
-                Return _internalSyncObject
-            End Get
-        End Property
-
         '''<summary>
         '''  Restituisce l'istanza di ResourceManager nella cache utilizzata da questa classe.
         '''</summary>
@@ -36,49 +14,28 @@ Namespace My.Resources
         Friend Shared ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
             Get
                 If Object.ReferenceEquals(resourceMan, Nothing) Then
-                    Threading.Monitor.Enter(InternalSyncObject)
-                    Try
-                        If Object.ReferenceEquals(resourceMan, Nothing) Then
-                            Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("Landador.Res", GetType(Res).Assembly)
-                            Global.System.Threading.Interlocked.Exchange(resourceMan, temp)
-                        End If
-                    Finally
-                        Threading.Monitor.Exit(InternalSyncObject)
-                    End Try
+                    Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("Landador.Res", GetType(Res).Assembly)
+                    resourceMan = temp
                 End If
                 Return resourceMan
             End Get
         End Property
 
-        '''<summary>
-        '''  Esegue l'override della proprietà CurrentUICulture del thread corrente per tutte le
-        '''  ricerche di risorse eseguite utilizzando questa classe di risorse fortemente tipizzata.
-        '''</summary>
-        <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Friend Shared Property Culture() As Global.System.Globalization.CultureInfo
-            Get
-                Return resourceCulture
-            End Get
-            Set
-                resourceCulture = value
-            End Set
-        End Property
-
         Friend Shared ReadOnly Property Constant() As String
             Get
-                Return ResourceManager.GetString("Constant", resourceCulture)
+                Return ResourceManager.GetString("Constant")
             End Get
         End Property
 
         Friend Shared ReadOnly Property Constant2() As String
             Get
-                Return ResourceManager.GetString("Constant2", resourceCulture)
+                Return ResourceManager.GetString("Constant2")
             End Get
         End Property
 
         Friend Shared ReadOnly Property Definition() As String
             Get
-                Return ResourceManager.GetString("Definition", resourceCulture)
+                Return ResourceManager.GetString("Definition")
             End Get
         End Property
     End Class
