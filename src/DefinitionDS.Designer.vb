@@ -1784,14 +1784,6 @@ Partial Public Class DefinitionDS
             End Get
         End Property
         
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Default ReadOnly Property Item(ByVal index As Integer) As MainCodesRow
-            Get
-                Return CType(Me.Rows(index),MainCodesRow)
-            End Get
-        End Property
-        
         <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public Event MainCodesRowChanging As MainCodesRowChangeEventHandler
         
@@ -1803,22 +1795,6 @@ Partial Public Class DefinitionDS
         
         <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public Event MainCodesRowDeleted As MainCodesRowChangeEventHandler
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Overloads Sub AddMainCodesRow(ByVal row As MainCodesRow)
-            Me.Rows.Add(row)
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Overloads Function AddMainCodesRow(ByVal Protocol As Integer, ByVal MainCode As Integer, ByVal Errors As String) As MainCodesRow
-            Dim rowMainCodesRow As MainCodesRow = CType(Me.NewRow,MainCodesRow)
-            Dim columnValuesArray() As Object = New Object() {Protocol, MainCode, Errors}
-            rowMainCodesRow.ItemArray = columnValuesArray
-            Me.Rows.Add(rowMainCodesRow)
-            Return rowMainCodesRow
-        End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
@@ -1861,12 +1837,6 @@ Partial Public Class DefinitionDS
             Me.columnProtocol.AllowDBNull = false
             Me.columnMainCode.AllowDBNull = false
         End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Function NewMainCodesRow() As MainCodesRow
-            Return CType(Me.NewRow,MainCodesRow)
-        End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
@@ -1914,12 +1884,6 @@ Partial Public Class DefinitionDS
             If (Not (Me.MainCodesRowDeletingEvent) Is Nothing) Then
                 RaiseEvent MainCodesRowDeleting(Me, New MainCodesRowChangeEvent(CType(e.Row,MainCodesRow), e.Action))
             End If
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Sub RemoveMainCodesRow(ByVal row As MainCodesRow)
-            Me.Rows.Remove(row)
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
@@ -2035,13 +1999,6 @@ Partial Public Class DefinitionDS
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
-            MyBase.New(info, context)
-            Me.InitVars
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public ReadOnly Property ProtocolColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnProtocol
@@ -2058,34 +2015,9 @@ Partial Public Class DefinitionDS
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public ReadOnly Property SubCodeColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnSubCode
-            End Get
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public ReadOnly Property ErrorsColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnErrors
-            End Get
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0"),  _
-         Global.System.ComponentModel.Browsable(false)>  _
-        Public ReadOnly Property Count() As Integer
-            Get
-                Return Me.Rows.Count
-            End Get
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Default ReadOnly Property Item(ByVal index As Integer) As SubCodesRow
-            Get
-                Return CType(Me.Rows(index),SubCodesRow)
             End Get
         End Property
         
@@ -2100,22 +2032,6 @@ Partial Public Class DefinitionDS
         
         <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public Event SubCodesRowDeleted As SubCodesRowChangeEventHandler
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Overloads Sub AddSubCodesRow(ByVal row As SubCodesRow)
-            Me.Rows.Add(row)
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Overloads Function AddSubCodesRow(ByVal Protocol As Integer, ByVal MainCode As Integer, ByVal SubCode As Integer, ByVal Errors As String) As SubCodesRow
-            Dim rowSubCodesRow As SubCodesRow = CType(Me.NewRow,SubCodesRow)
-            Dim columnValuesArray() As Object = New Object() {Protocol, MainCode, SubCode, Errors}
-            rowSubCodesRow.ItemArray = columnValuesArray
-            Me.Rows.Add(rowSubCodesRow)
-            Return rowSubCodesRow
-        End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
@@ -2752,27 +2668,6 @@ Partial Public Class DefinitionDS
             Me(Me.tableElencoTipoDati.TipoWin32Column) = Global.System.Convert.DBNull
         End Sub
         
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Function IsNumBitNull() As Boolean
-            Return Me.IsNull(Me.tableElencoTipoDati.NumBitColumn)
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Sub SetNumBitNull()
-            Me(Me.tableElencoTipoDati.NumBitColumn) = Global.System.Convert.DBNull
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Function GetTipoDatiRows() As TipoDatiRow()
-            If (Me.Table.ChildRelations("ElencoTipoDatiTipoDati") Is Nothing) Then
-                Return New TipoDatiRow(-1) {}
-            Else
-                Return CType(MyBase.GetChildRows(Me.Table.ChildRelations("ElencoTipoDatiTipoDati")),TipoDatiRow())
-            End If
-        End Function
     End Class
     
     '''<summary>
@@ -2792,28 +2687,6 @@ Partial Public Class DefinitionDS
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Property Protocol() As Integer
-            Get
-                Return CType(Me(Me.tableMainCodes.ProtocolColumn),Integer)
-            End Get
-            Set
-                Me(Me.tableMainCodes.ProtocolColumn) = value
-            End Set
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Property MainCode() As Integer
-            Get
-                Return CType(Me(Me.tableMainCodes.MainCodeColumn),Integer)
-            End Get
-            Set
-                Me(Me.tableMainCodes.MainCodeColumn) = value
-            End Set
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public Property Errors() As String
             Get
                 Try 
@@ -2827,27 +2700,6 @@ Partial Public Class DefinitionDS
             End Set
         End Property
         
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Function IsErrorsNull() As Boolean
-            Return Me.IsNull(Me.tableMainCodes.ErrorsColumn)
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Sub SetErrorsNull()
-            Me(Me.tableMainCodes.ErrorsColumn) = Global.System.Convert.DBNull
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Function GetSubCodesRows() As SubCodesRow()
-            If (Me.Table.ChildRelations("MainCodesSubCodes") Is Nothing) Then
-                Return New SubCodesRow(-1) {}
-            Else
-                Return CType(MyBase.GetChildRows(Me.Table.ChildRelations("MainCodesSubCodes")),SubCodesRow())
-            End If
-        End Function
     End Class
     
     '''<summary>
@@ -2867,39 +2719,6 @@ Partial Public Class DefinitionDS
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Property Protocol() As Integer
-            Get
-                Return CType(Me(Me.tableSubCodes.ProtocolColumn),Integer)
-            End Get
-            Set
-                Me(Me.tableSubCodes.ProtocolColumn) = value
-            End Set
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Property MainCode() As Integer
-            Get
-                Return CType(Me(Me.tableSubCodes.MainCodeColumn),Integer)
-            End Get
-            Set
-                Me(Me.tableSubCodes.MainCodeColumn) = value
-            End Set
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Property SubCode() As Integer
-            Get
-                Return CType(Me(Me.tableSubCodes.SubCodeColumn),Integer)
-            End Get
-            Set
-                Me(Me.tableSubCodes.SubCodeColumn) = value
-            End Set
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public Property Errors() As String
             Get
                 Try 
@@ -2913,28 +2732,6 @@ Partial Public Class DefinitionDS
             End Set
         End Property
         
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Property MainCodesRow() As MainCodesRow
-            Get
-                Return CType(Me.GetParentRow(Me.Table.ParentRelations("MainCodesSubCodes")),MainCodesRow)
-            End Get
-            Set
-                Me.SetParentRow(value, Me.Table.ParentRelations("MainCodesSubCodes"))
-            End Set
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Function IsErrorsNull() As Boolean
-            Return Me.IsNull(Me.tableSubCodes.ErrorsColumn)
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Sub SetErrorsNull()
-            Me(Me.tableSubCodes.ErrorsColumn) = Global.System.Convert.DBNull
-        End Sub
     End Class
     
     '''<summary>
@@ -2944,33 +2741,12 @@ Partial Public Class DefinitionDS
     Public Class ElencoTipoPLCRowChangeEvent
         Inherits Global.System.EventArgs
         
-        Private eventRow As ElencoTipoPLCRow
-        
-        Private eventAction As Global.System.Data.DataRowAction
-        
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public Sub New(ByVal row As ElencoTipoPLCRow, ByVal action As Global.System.Data.DataRowAction)
             MyBase.New
-            Me.eventRow = row
-            Me.eventAction = action
         End Sub
         
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public ReadOnly Property Row() As ElencoTipoPLCRow
-            Get
-                Return Me.eventRow
-            End Get
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
-            Get
-                Return Me.eventAction
-            End Get
-        End Property
     End Class
     
     '''<summary>
@@ -2980,33 +2756,12 @@ Partial Public Class DefinitionDS
     Public Class ElencoAreaRowChangeEvent
         Inherits Global.System.EventArgs
         
-        Private eventRow As ElencoAreaRow
-        
-        Private eventAction As Global.System.Data.DataRowAction
-        
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public Sub New(ByVal row As ElencoAreaRow, ByVal action As Global.System.Data.DataRowAction)
             MyBase.New
-            Me.eventRow = row
-            Me.eventAction = action
         End Sub
         
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public ReadOnly Property Row() As ElencoAreaRow
-            Get
-                Return Me.eventRow
-            End Get
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
-            Get
-                Return Me.eventAction
-            End Get
-        End Property
     End Class
     
     '''<summary>
@@ -3016,33 +2771,12 @@ Partial Public Class DefinitionDS
     Public Class TipoDatiRowChangeEvent
         Inherits Global.System.EventArgs
         
-        Private eventRow As TipoDatiRow
-        
-        Private eventAction As Global.System.Data.DataRowAction
-        
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public Sub New(ByVal row As TipoDatiRow, ByVal action As Global.System.Data.DataRowAction)
             MyBase.New
-            Me.eventRow = row
-            Me.eventAction = action
         End Sub
         
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public ReadOnly Property Row() As TipoDatiRow
-            Get
-                Return Me.eventRow
-            End Get
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
-            Get
-                Return Me.eventAction
-            End Get
-        End Property
     End Class
     
     '''<summary>
@@ -3052,33 +2786,12 @@ Partial Public Class DefinitionDS
     Public Class ElencoTipoDatiRowChangeEvent
         Inherits Global.System.EventArgs
         
-        Private eventRow As ElencoTipoDatiRow
-        
-        Private eventAction As Global.System.Data.DataRowAction
-        
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public Sub New(ByVal row As ElencoTipoDatiRow, ByVal action As Global.System.Data.DataRowAction)
             MyBase.New
-            Me.eventRow = row
-            Me.eventAction = action
         End Sub
         
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public ReadOnly Property Row() As ElencoTipoDatiRow
-            Get
-                Return Me.eventRow
-            End Get
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
-            Get
-                Return Me.eventAction
-            End Get
-        End Property
     End Class
     
     '''<summary>
@@ -3088,33 +2801,12 @@ Partial Public Class DefinitionDS
     Public Class MainCodesRowChangeEvent
         Inherits Global.System.EventArgs
         
-        Private eventRow As MainCodesRow
-        
-        Private eventAction As Global.System.Data.DataRowAction
-        
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public Sub New(ByVal row As MainCodesRow, ByVal action As Global.System.Data.DataRowAction)
             MyBase.New
-            Me.eventRow = row
-            Me.eventAction = action
         End Sub
         
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public ReadOnly Property Row() As MainCodesRow
-            Get
-                Return Me.eventRow
-            End Get
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
-            Get
-                Return Me.eventAction
-            End Get
-        End Property
     End Class
     
     '''<summary>
@@ -3124,33 +2816,12 @@ Partial Public Class DefinitionDS
     Public Class SubCodesRowChangeEvent
         Inherits Global.System.EventArgs
         
-        Private eventRow As SubCodesRow
-        
-        Private eventAction As Global.System.Data.DataRowAction
-        
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public Sub New(ByVal row As SubCodesRow, ByVal action As Global.System.Data.DataRowAction)
             MyBase.New
-            Me.eventRow = row
-            Me.eventAction = action
         End Sub
         
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public ReadOnly Property Row() As SubCodesRow
-            Get
-                Return Me.eventRow
-            End Get
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
-            Get
-                Return Me.eventAction
-            End Get
-        End Property
     End Class
     
 End Class
