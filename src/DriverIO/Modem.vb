@@ -23,31 +23,24 @@ Namespace DriverIO
 		End Enum
 
 		''' <summary>
-		''' Command echo: E0, E1.
+		''' Command echo: Disable sends E0.
 		''' </summary>
 		Public Enum EchoFlags
 			Disable
-			Enable
 		End Enum
 
 		''' <summary>
-		''' Speaker: Default leaves the modem's setting; M0, M1 (until carrier), M2 (always on).
+		''' Speaker: Default leaves the modem's setting.
 		''' </summary>
 		Public Enum SpeakerFlags
 			[Default]
-			Off
-			OnUntilCarrier
-			AlwaysOn
 		End Enum
 
 		''' <summary>
-		''' Speaker volume: Default leaves the modem's setting; L1, L2, L3.
+		''' Speaker volume: Default leaves the modem's setting.
 		''' </summary>
 		Public Enum VolumeFlags
 			[Default]
-			Low
-			Medium
-			High
 		End Enum
 
 		''' <summary>
@@ -88,24 +81,8 @@ Namespace DriverIO
 		''' The dial command, e.g. "ATE0DP0123456"; Dial becomes the pending command.
 		''' </summary>
 		Public Function Dial(ByVal number As String, ByVal echo As EchoFlags, ByVal speaker As SpeakerFlags, ByVal volume As VolumeFlags) As String
-			Dim s As String = "AT"
-			If echo = EchoFlags.Disable Then s &= "E0" Else s &= "E1"
-			Select Case speaker
-				Case SpeakerFlags.Off
-					s &= "M0"
-				Case SpeakerFlags.OnUntilCarrier
-					s &= "M1"
-				Case SpeakerFlags.AlwaysOn
-					s &= "M2"
-			End Select
-			Select Case volume
-				Case VolumeFlags.Low
-					s &= "L1"
-				Case VolumeFlags.Medium
-					s &= "L2"
-				Case VolumeFlags.High
-					s &= "L3"
-			End Select
+			' Each flag has one value: echo off; speaker and volume as the modem has them.
+			Dim s As String = "ATE0"
 			If mToneDialing Then s &= "DT" Else s &= "DP"
 			s &= number
 			setCommand(ModemCommands.Dial, s, DialTimeout)

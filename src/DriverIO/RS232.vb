@@ -3,14 +3,11 @@ Imports System.IO.Ports
 Namespace DriverIO
 
 	''' <summary>
-	''' Serial port "COM" &amp; n, over System.IO.Ports.SerialPort. Dtr and Rts may be set before
-	''' or after Open.
+	''' Serial port "COM" &amp; n, over System.IO.Ports.SerialPort.
 	''' </summary>
 	Public Class RS232
 
 		Private mPort As SerialPort
-		Private mDtr As Boolean
-		Private mRts As Boolean
 
 		Private Shared Function portName(ByVal port As Integer) As String
 			Return "COM" & port.ToString
@@ -32,23 +29,16 @@ Namespace DriverIO
 			End Try
 		End Function
 
-		Public Property Dtr() As Boolean
-			Get
-				Return mDtr
-			End Get
+		' Dtr and Rts are raised once the port is open.
+		Public WriteOnly Property Dtr() As Boolean
 			Set(ByVal value As Boolean)
-				mDtr = value
-				If mPort IsNot Nothing Then mPort.DtrEnable = value
+				mPort.DtrEnable = value
 			End Set
 		End Property
 
-		Public Property Rts() As Boolean
-			Get
-				Return mRts
-			End Get
+		Public WriteOnly Property Rts() As Boolean
 			Set(ByVal value As Boolean)
-				mRts = value
-				If mPort IsNot Nothing Then mPort.RtsEnable = value
+				mPort.RtsEnable = value
 			End Set
 		End Property
 
@@ -61,8 +51,6 @@ Namespace DriverIO
 		Public Sub Open(ByVal port As Integer, ByVal baud As Integer, ByVal dataBits As Integer, ByVal stopBits As StopBitEnum, ByVal parity As ParityEnum)
 			Dim sb As System.IO.Ports.StopBits = If(stopBits = StopBitEnum.Two, System.IO.Ports.StopBits.Two, System.IO.Ports.StopBits.One)
 			Dim sp As New SerialPort(portName(port), baud, CType(CInt(parity), System.IO.Ports.Parity), dataBits, sb)
-			sp.DtrEnable = mDtr
-			sp.RtsEnable = mRts
 			sp.Open()
 			mPort = sp
 		End Sub
@@ -77,7 +65,6 @@ Namespace DriverIO
 		End Sub
 
 		Public Sub Write(ByVal b As Byte())
-			If mPort Is Nothing Then Throw New InvalidOperationException("The port is closed.")
 			mPort.Write(b, 0, b.Length)
 		End Sub
 
@@ -85,7 +72,6 @@ Namespace DriverIO
 		''' Reads what has arrived, waiting at most timeout ms for the first byte; 0 when none came.
 		''' </summary>
 		Public Function Read(ByVal buffer As Byte(), ByVal offset As Integer, ByVal count As Integer, ByVal timeout As Integer) As Integer
-			If mPort Is Nothing Then Throw New InvalidOperationException("The port is closed.")
 			mPort.ReadTimeout = timeout
 			Try
 				Return mPort.Read(buffer, offset, count)
