@@ -5,15 +5,10 @@
 
 Namespace Win32
 
-	''' <summary>Drive types as kernel32 GetDriveType returns them.</summary>
+	''' <summary>Drive types as kernel32 GetDriveType returns them (the two the program names).</summary>
 	Public Enum DriveType As Integer
-		DRIVE_UNKNOWN = 0
 		DRIVE_NO_ROOT_DIR = 1
-		DRIVE_REMOVABLE = 2
 		DRIVE_FIXED = 3
-		DRIVE_REMOTE = 4
-		DRIVE_CDROM = 5
-		DRIVE_RAMDISK = 6
 	End Enum
 
 	''' <summary>Volume information as kernel32 GetVolumeInformation returns it.</summary>
@@ -39,12 +34,9 @@ Namespace Win32
 		End Function
 
 		Public Shared Function GetDriveVolumeInfo(ByVal root As String) As VolumeInfo
-			Dim d As IO.DriveInfo = trovaDrive(root)
+			' Asked only of a fixed drive, so the drive is found.
+			Dim nome As String = trovaDrive(root).Name
 			Dim info As New VolumeInfo
-			Dim nome As String = String.Empty
-			If d IsNot Nothing Then
-				nome = d.Name
-			End If
 			' FNV-1a of the machine identity and the drive root.
 			Dim h As UInteger = 2166136261UI
 			For Each b As Byte In Text.Encoding.UTF8.GetBytes(identitàMacchina() & "|" & nome)
@@ -57,9 +49,6 @@ Namespace Win32
 		' The mounted drive whose root is the longest start of root.
 		Private Shared Function trovaDrive(ByVal root As String) As IO.DriveInfo
 			Dim trovato As IO.DriveInfo = Nothing
-			If String.IsNullOrEmpty(root) Then
-				Return Nothing
-			End If
 			For Each d As IO.DriveInfo In IO.DriveInfo.GetDrives()
 				If root.StartsWith(d.Name, StringComparison.OrdinalIgnoreCase) AndAlso _
 				   (trovato Is Nothing OrElse d.Name.Length > trovato.Name.Length) Then

@@ -4,7 +4,7 @@
 ' It is a part of Module OPC, so both the unqualified calls in OPC.vb and the calls written as
 ' OPC.UpdateTag, OPC.NumbrClientConnections ... bind to it. Only the functions the program calls are here.
 '
-' It keeps the tag table (handles from 1, name, value, quality, writable, updates suspended) and serves
+' It keeps the tag table (handles from 1, name, value, quality, writable) and serves
 ' OPC clients over a loopback text protocol on the TCP port named by the environment variable
 ' WTOPCSVR_PORT (without it, no client can connect). One command a line, replies end with a line feed,
 ' fields are separated by a tab, values are written with invariant formatting and the quality is the
@@ -41,12 +41,10 @@ Partial Module OPC
 		Public Valore As Object
 		Public Qualita As Short
 		Public Scrivibile As Boolean
-		Public Sospeso As Boolean
 	End Class
 
 	Private mTag As New SortedDictionary(Of Integer, TagOPC)
 	Private mUltimoHandle As Integer
-	Private mVendorInfo As String
 
 	Private mWriteCallback As WriteDelegate
 	Private mConvertToNative As Boolean
@@ -54,8 +52,8 @@ Partial Module OPC
 	Private mItemRemovedCallback As ItemRemovedDelegate
 	Private mDisconnectCallback As DisconnectDelegate
 
+	' The vendor name is shown by OPC browsers; the loopback protocol has none.
 	Public Function SetVendorInfo(ByVal VendorInfo As String) As Integer
-		mVendorInfo = VendorInfo
 		Return 1
 	End Function
 
@@ -64,7 +62,6 @@ Partial Module OPC
 	''' </summary>
 	Public Function InitWTOPCsvr(ByRef CLSID_Svr As Byte, ByVal ServerRate As Integer) As Integer
 		mContesto = SynchronizationContext.Current
-		If mListener IsNot Nothing Then Return 0
 		Dim testo As String = Environment.GetEnvironmentVariable("WTOPCSVR_PORT")
 		If String.IsNullOrEmpty(testo) Then Return 0
 		Dim porta As Integer
@@ -141,14 +138,13 @@ Partial Module OPC
 	End Function
 
 	''' <summary>
-	''' OnOff different from 0 suspends the updates of the tag to the clients; writes are still allowed.
+	''' The loopback protocol pushes no updates (clients read the values), so there is nothing to
+	''' suspend: 1 for a known tag.
 	''' </summary>
 	Public Function SuspendTagUpdates(ByVal TagHandle As Integer, ByVal OnOff As Integer) As Integer
 		SyncLock mTag
-			Dim t As TagOPC = Nothing
-			If Not mTag.TryGetValue(TagHandle, t) Then Return 0
-			t.Sospeso = OnOff <> 0
-			Return 1
+			If mTag.ContainsKey(TagHandle) Then Return 1
+			Return 0
 		End SyncLock
 	End Function
 
@@ -277,11 +273,7 @@ Partial Module OPC
 					Exit Do
 				End If
 				Dim risposta As String = Nothing
-				If mContesto Is Nothing Then
-					risposta = Esegui(riga)
-				Else
-					mContesto.Send(Sub(stato) risposta = Esegui(riga), Nothing)
-				End If
+				mContesto.Send(Sub(stato) risposta = Esegui(riga), Nothing)
 				Scrivi(c, risposta)
 			Loop
 		Catch ex As Exception
@@ -293,11 +285,8 @@ Partial Module OPC
 				mClient.Remove(c)
 				rimasti = mClient.Count
 				' Posted under the lock, so the callbacks arrive in the order the clients left.
-				If mDisconnectCallback IsNot Nothing AndAlso mContesto IsNot Nothing Then
-					mContesto.Post(Sub(stato) mDisconnectCallback(rimasti), Nothing)
-				End If
+				mContesto.Post(Sub(stato) mDisconnectCallback(rimasti), Nothing)
 			End SyncLock
-			If mDisconnectCallback IsNot Nothing AndAlso mContesto Is Nothing Then mDisconnectCallback(rimasti)
 		End Try
 	End Sub
 
@@ -346,17 +335,13 @@ Partial Module OPC
 					If Not tag.Scrivibile Then Return "error read-only item"
 					Dim valore As Object = parti(2).Trim()
 					If mConvertToNative AndAlso Not ConvertiNativo(CStr(valore), tag.Valore, valore) Then Return "error bad type"
-					If mWriteCallback Is Nothing Then
-						UpdateTag(tag.Handle, valore, tag.Qualita)
-						Return "ok"
-					End If
 					Dim deviceError As Integer = 0
 					mWriteCallback(tag.Handle, valore, deviceError)
 					If deviceError <> 0 Then Return "error " & deviceError
 					Return "ok"
 
 				Case "subscribe"
-					If mUnknownItemCallback IsNot Nothing Then mUnknownItemCallback("", item)
+					mUnknownItemCallback("", item)
 					SyncLock mTag
 						If TagDalNome(item) Is Nothing Then Return "error unknown item"
 					End SyncLock
@@ -367,7 +352,7 @@ Partial Module OPC
 						tag = TagDalNome(item)
 					End SyncLock
 					If tag Is Nothing Then Return "error unknown item"
-					If mItemRemovedCallback IsNot Nothing Then mItemRemovedCallback(tag.Handle, "", item)
+					mItemRemovedCallback(tag.Handle, "", item)
 					Return "ok"
 			End Select
 		Catch ex As Exception
@@ -381,7 +366,7 @@ Partial Module OPC
 		SyncLock mTag
 			tag = TagDalNome(item)
 		End SyncLock
-		If tag Is Nothing AndAlso mUnknownItemCallback IsNot Nothing Then
+		If tag Is Nothing Then
 			mUnknownItemCallback("", item)
 			SyncLock mTag
 				tag = TagDalNome(item)
