@@ -59,12 +59,9 @@ Namespace Background
 		End Property
 
 #Region "Avvio e cancellazione"
-		''' <summary>Starts DoWork on a new background thread. Throws if a run is in progress.</summary>
+		''' <summary>Starts DoWork on a new background thread.</summary>
 		Protected Sub Start()
 			SyncLock mLock
-				If mIsRunning Then
-					Throw New InvalidOperationException("The operation is already running.")
-				End If
 				mIsRunning = True
 				mCancelRequested = False
 				mCancelAcknowledged = False
@@ -99,11 +96,7 @@ Namespace Background
 				End If
 				mCancelAcknowledged = True
 			End SyncLock
-			If mTarget Is Nothing Then
-				RaiseEvent Cancelled(Me, EventArgs.Empty)
-			Else
-				post(CancelledEvent, EventArgs.Empty)
-			End If
+			post(CancelledEvent, EventArgs.Empty)
 		End Sub
 
 		Private Sub esegui()
@@ -112,12 +105,7 @@ Namespace Background
 				DoWork()
 			Catch ex As Exception
 				fallito = True
-				Dim e As New ThreadExceptionEventArgs(ex)
-				If mTarget Is Nothing Then
-					RaiseEvent Failed(Me, e)
-				Else
-					post(FailedEvent, e)
-				End If
+				post(FailedEvent, New ThreadExceptionEventArgs(ex))
 			End Try
 			Dim completato As Boolean
 			SyncLock mLock
@@ -139,25 +127,23 @@ Namespace Background
 #Region "Eventi"
 		''' <summary>Called on the worker thread when DoWork ended normally; raises Completed.</summary>
 		Protected Overridable Sub OnCompleted()
-			If mTarget Is Nothing Then
-				RaiseEvent Completed(Me, EventArgs.Empty)
-			Else
-				post(CompletedEvent, EventArgs.Empty)
-			End If
+			post(CompletedEvent, EventArgs.Empty)
 		End Sub
 
 		Protected Sub OnLog(ByVal msg As String)
-			Dim e As New MsgEventArgs(msg)
-			If mTarget Is Nothing Then
-				RaiseEvent Log(Me, e)
-			Else
-				post(LogEvent, e)
-			End If
+			post(LogEvent, New MsgEventArgs(msg))
 		End Sub
 
-		''' <summary>Posts the handlers of an event to the Target's thread without waiting.</summary>
+		''' <summary>
+		''' Posts the handlers of an event to the Target's thread without waiting; with no Target
+		''' runs them here.
+		''' </summary>
 		Private Sub post(ByVal handler As [Delegate], ByVal e As EventArgs)
 			If handler Is Nothing Then
+				Return
+			End If
+			If mTarget Is Nothing Then
+				handler.DynamicInvoke(Me, e)
 				Return
 			End If
 			Try

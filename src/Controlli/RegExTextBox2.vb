@@ -29,7 +29,6 @@ Namespace Controlli
 				Return mPattern
 			End Get
 			Set(ByVal value As String)
-				If value Is Nothing Then value = String.Empty
 				mPattern = value
 			End Set
 		End Property
@@ -69,7 +68,6 @@ Namespace Controlli
 				Return mMinValue
 			End Get
 			Set(ByVal value As String)
-				If value Is Nothing Then value = String.Empty
 				mMinValue = value
 			End Set
 		End Property
@@ -83,7 +81,6 @@ Namespace Controlli
 				Return mMaxValue
 			End Get
 			Set(ByVal value As String)
-				If value Is Nothing Then value = String.Empty
 				mMaxValue = value
 			End Set
 		End Property
@@ -128,14 +125,8 @@ Namespace Controlli
 							msg = "Il nome deve avere da 1 a 32 caratteri: lettere, cifre o '_', senza spazi."
 						Case RegExp.Patterns.IpHostNameType
 							msg = "Inserire un indirizzo IP (es. 192.168.0.1) o un nome host."
-						Case RegExp.Patterns.HostNamePattern
-							msg = "Nome host non valido."
-						Case RegExp.Patterns.ipNoMask
-							msg = "Indirizzo IP non valido (es. 192.168.0.1)."
 						Case RegExp.Patterns.mintMaxType, RegExp.Patterns.NumeroIntero
 							msg = "Il valore deve essere un numero intero."
-						Case Else
-							msg = "Valore non valido."
 					End Select
 				Else
 					msg = "Valore non valido."

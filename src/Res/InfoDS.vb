@@ -9,7 +9,6 @@ Namespace Res
 
 		Private mTableApplication As ApplicationDataTable
 		Private mTableOptions As OptionsDataTable
-		Private mRelationApplicationOptions As Global.System.Data.DataRelation
 
 		Public Sub New()
 			MyBase.New()
@@ -26,24 +25,14 @@ Namespace Res
 
 		Private Sub InitClass()
 			Me.DataSetName = "InfoDS"
-			Me.Prefix = ""
 			Me.Namespace = "http://tempuri.org/InfoDS.xsd"
-			Me.EnforceConstraints = True
 			mTableApplication = New ApplicationDataTable()
 			MyBase.Tables.Add(mTableApplication)
 			mTableOptions = New OptionsDataTable()
 			MyBase.Tables.Add(mTableOptions)
-			Dim fkc As New Global.System.Data.ForeignKeyConstraint("ApplicationOptions", _
+			Me.Relations.Add(New Global.System.Data.DataRelation("ApplicationOptions", _
 				New Global.System.Data.DataColumn() {mTableApplication.AppIDColumn}, _
-				New Global.System.Data.DataColumn() {mTableOptions.AppIDColumn})
-			mTableOptions.Constraints.Add(fkc)
-			fkc.AcceptRejectRule = Global.System.Data.AcceptRejectRule.None
-			fkc.DeleteRule = Global.System.Data.Rule.Cascade
-			fkc.UpdateRule = Global.System.Data.Rule.Cascade
-			mRelationApplicationOptions = New Global.System.Data.DataRelation("ApplicationOptions", _
-				New Global.System.Data.DataColumn() {mTableApplication.AppIDColumn}, _
-				New Global.System.Data.DataColumn() {mTableOptions.AppIDColumn}, False)
-			Me.Relations.Add(mRelationApplicationOptions)
+				New Global.System.Data.DataColumn() {mTableOptions.AppIDColumn}, False))
 		End Sub
 
 #Region "Application"
@@ -77,8 +66,6 @@ Namespace Res
 				mColumnFileImportExt = New Global.System.Data.DataColumn("FileImportExt", GetType(String))
 				Me.Columns.Add(mColumnFileImportExt)
 				Me.Constraints.Add(New Global.System.Data.UniqueConstraint("InfoDSKey1", New Global.System.Data.DataColumn() {mColumnAppID}, True))
-				mColumnAppID.AllowDBNull = False
-				mColumnAppID.Unique = True
 				Me.EndInit()
 			End Sub
 
@@ -149,12 +136,6 @@ Namespace Res
 				MyBase.New(rb)
 				mTableApplication = CType(Me.Table, ApplicationDataTable)
 			End Sub
-
-			Public ReadOnly Property AppID() As Integer
-				Get
-					Return CType(Me(mTableApplication.AppIDColumn), Integer)
-				End Get
-			End Property
 
 			''' <summary>
 			''' Estensione dei file di progetto, punto compreso.
