@@ -4,21 +4,7 @@
 <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
 Friend Class Icons
 
-	Private Shared resourceMan As Global.System.Resources.ResourceManager
-
-	'''<summary>
-	'''  Restituisce l'istanza di ResourceManager nella cache utilizzata da questa classe.
-	'''</summary>
-	<Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
-	Friend Shared ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
-		Get
-			If Object.ReferenceEquals(resourceMan, Nothing) Then
-				Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("Landador.Icons", GetType(Icons).Assembly)
-				resourceMan = temp
-			End If
-			Return resourceMan
-		End Get
-	End Property
+	Private Shared ReadOnly ResourceManager As New Global.System.Resources.ResourceManager("Landador.Icons", GetType(Icons).Assembly)
 
 	Friend Shared ReadOnly Property New_01() As Global.System.Drawing.Icon
 		Get

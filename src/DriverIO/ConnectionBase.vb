@@ -193,7 +193,7 @@ Namespace DriverIO
 		''' <summary>
 		''' A dotted address as it is, otherwise the host's first IPv4 address (or its first one).
 		''' </summary>
-		Protected Shared Function ResolveHost(ByVal host As String) As IPAddress
+		Friend Shared Function ResolveHost(ByVal host As String) As IPAddress
 			Dim address As IPAddress = Nothing
 			If IPAddress.TryParse(host, address) Then Return address
 			Dim list As IPAddress() = Dns.GetHostAddresses(host)

@@ -194,14 +194,7 @@ Namespace FTP
 
 #Region " Privati "
 		Private Function connectSocket(ByVal host As String, ByVal port As Integer, ByVal control As Boolean) As Socket
-			Dim address As IPAddress = Nothing
-			If Not IPAddress.TryParse(host, address) Then
-				address = Nothing
-				For Each a As IPAddress In Dns.GetHostAddresses(host)
-					If address Is Nothing OrElse (a.AddressFamily = AddressFamily.InterNetwork AndAlso address.AddressFamily <> AddressFamily.InterNetwork) Then address = a
-				Next
-				If address Is Nothing Then Throw New SocketException(CInt(SocketError.HostNotFound))
-			End If
+			Dim address As IPAddress = DriverIO.ConnectionBase.ResolveHost(host)
 			Dim s As New Socket(address.AddressFamily, SocketType.Stream, ProtocolType.Tcp)
 			s.ReceiveTimeout = SocketTimeout
 			s.SendTimeout = SocketTimeout
@@ -250,7 +243,6 @@ Namespace FTP
 		End Function
 
 		Private Function command(ByVal cmd As String) As Reply
-			If mControl Is Nothing Then Throw New InvalidOperationException("Not logged in.")
 			Dim b As Byte() = mEncoding.GetBytes(cmd & vbCrLf)
 			mStream.Write(b, 0, b.Length)
 			Return readReply()
