@@ -13,7 +13,6 @@ Namespace Controlli
 		Inherits TextBox
 
 		Private mPattern As String = String.Empty
-		Private mRegExType As RegExp.Patterns
 		' No value: no message type was chosen, GetErrorMessage gives the generic text.
 		Private mRegExMsgType As Nullable(Of RegExp.Patterns)
 		Private mMinValue As String = String.Empty
@@ -37,12 +36,8 @@ Namespace Controlli
 		''' Setting it sets Pattern to the type's expression. Only the setter touches Pattern, so
 		''' a box that never sets it keeps its own Pattern.
 		''' </summary>
-		Public Property RegExType() As RegExp.Patterns
-			Get
-				Return mRegExType
-			End Get
+		Public WriteOnly Property RegExType() As RegExp.Patterns
 			Set(ByVal value As RegExp.Patterns)
-				mRegExType = value
 				Pattern = RegExp.GetPattern(value)
 			End Set
 		End Property

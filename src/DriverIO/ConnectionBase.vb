@@ -44,8 +44,6 @@ Namespace DriverIO
 		' Advanced by Connect and Disconnect: events and replies of an older session are dropped.
 		Private mSession As Integer
 		Private mOpen As Boolean
-		' Whole replies that arrived while none was awaited: Receive takes them, a send clears them.
-		Private mPending As New Queue(Of Byte())
 		Private mReader As Thread
 
 		Protected Sub New(ByVal target As ISynchronizeInvoke)
@@ -86,7 +84,6 @@ Namespace DriverIO
 				If mOpen Then Return
 				mOpen = True
 				mSession += 1
-				mPending.Clear()
 				Dim session As Integer = mSession
 				reader = New Thread(Sub() run(session, host, remotePort, comPort, baud, dataBits, stopBits, parity))
 				reader.IsBackground = True
@@ -105,7 +102,6 @@ Namespace DriverIO
 				mSession += 1
 				mOpen = False
 				disarm()
-				mPending.Clear()
 				reader = mReader
 				mReader = Nothing
 			End SyncLock
@@ -120,15 +116,13 @@ Namespace DriverIO
 		End Sub
 
 		''' <summary>
-		''' Drops whatever arrived before, sends and waits for the reply: DataReceived, or TimeOut
-		''' when the timeout runs out first.
+		''' Sends and waits for the reply: DataReceived, or TimeOut when the timeout runs out first.
 		''' </summary>
 		Public Sub SendAndReceive(ByVal b As Byte())
 			Dim session As Integer
 			SyncLock mLock
 				session = mSession
 				mRequestId += 1
-				mPending.Clear()
 				arm()
 			End SyncLock
 			Try
@@ -147,12 +141,7 @@ Namespace DriverIO
 		''' </summary>
 		Public Sub Receive()
 			SyncLock mLock
-				If mPending.Count > 0 Then
-					disarm()
-					post(mSession, EventKind.DataReceived, New DataEventArgs(mPending.Dequeue()))
-				Else
-					arm()
-				End If
+				arm()
 			End SyncLock
 		End Sub
 #End Region
@@ -181,12 +170,11 @@ Namespace DriverIO
 
 #Region " Interni "
 		''' <summary>
-		''' Drops any reply being collected or queued, as if it had not arrived.
+		''' Drops any reply being collected, as if it had not arrived.
 		''' </summary>
 		Protected Sub DiscardInput()
 			SyncLock mLock
 				mRequestId += 1
-				mPending.Clear()
 			End SyncLock
 		End Sub
 
@@ -252,13 +240,12 @@ Namespace DriverIO
 
 		Private Sub deliver(ByVal session As Integer, ByVal requestId As Integer, ByVal reply As Byte())
 			SyncLock mLock
-				' A reply that began before the last send or clear is late data: dropped.
+				' A reply that began before the last send or clear is late data: dropped, and so is
+				' one that comes while none is awaited, unless the link raises those.
 				If session <> mSession OrElse requestId <> mRequestId Then Return
 				If mWaiting OrElse RaisesUnsolicited Then
 					disarm()
 					post(session, EventKind.DataReceived, New DataEventArgs(reply))
-				Else
-					mPending.Enqueue(reply)
 				End If
 			End SyncLock
 		End Sub

@@ -1,8 +1,6 @@
 Namespace Finestre
 Public Class frmAbout
 
-    Private mByLandador As Boolean
-
     Public Property LogoImage() As Image
         Get
             Return picLogo.Image
@@ -67,12 +65,8 @@ Public Class frmAbout
     End Property
 
     ' Shows the line naming the library the program is built on.
-    Public Property ByLandador() As Boolean
-        Get
-            Return mByLandador
-        End Get
+    Public WriteOnly Property ByLandador() As Boolean
         Set(ByVal value As Boolean)
-            mByLandador = value
             lblByLandador.Visible = value
         End Set
     End Property
