@@ -19,9 +19,6 @@ Namespace Configurazione
 			Public Valori As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 		End Class
 
-		Public Sub New()
-		End Sub
-
 		Public Property File() As String
 			Get
 				Return mFile

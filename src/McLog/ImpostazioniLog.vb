@@ -15,9 +15,6 @@ Namespace McLog
 		Private mMostraDataOra As Boolean = True
 		Private mMostraIdThread As Boolean = False
 
-		Public Sub New()
-		End Sub
-
 #Region "Livelli"
 		Public Property ScriviEccezioni() As Boolean
 			Get

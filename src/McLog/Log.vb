@@ -134,7 +134,7 @@ Namespace McLog
 			Using frm As New frmImpostazioniLog(mImpostazioni, help, showTimeStamp, showThreadId, _
 			  showWarnings, showErrors, showInfo, showFatals)
 				frm.Text = mNome
-				If icon IsNot Nothing Then frm.Icon = icon
+				frm.Icon = icon
 				If frm.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
 					mImpostazioni = frm.Impostazioni
 				End If
