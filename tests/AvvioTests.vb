@@ -37,7 +37,10 @@ Public Class AvvioTests
 		' Newest first.
 		Assert.Contains(riga, p.Esegui(Function() p.Form.LogOutput.Items(0).SubItems(2).Text))
 		Using r As New StreamReader(New FileStream(modMain.FileLog, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
-			Assert.Contains(riga, r.ReadToEnd)
+			Dim testo As String = r.ReadToEnd
+			Assert.Contains(riga, testo)
+			' The run started with the log's own line.
+			Assert.Contains(vbTab & "Info" & vbTab & "Log - Debug", testo)
 		End Using
 	End Sub
 

@@ -14,7 +14,7 @@ Namespace McLog
 		Private Const FormatoDataOra As String = "dd/MM/yyyy HH:mm:ss"
 		Private Const FormatoOra As String = "HH:mm:ss"
 
-		' Title of the settings dialog.
+		' First line of each run and title of the settings dialog.
 		Private mNome As String
 		Private mListView As ListView
 		Private mWriter As StreamWriter
@@ -30,6 +30,8 @@ Namespace McLog
 			Dim fs As New FileStream(file, FileMode.Append, FileAccess.Write, FileShare.ReadWrite)
 			mWriter = New StreamWriter(fs, System.Text.Encoding.UTF8)
 			mWriter.AutoFlush = True
+			' Each run of the program starts its lines with the log's name.
+			WriteInfo(mNome)
 		End Sub
 
 #Region "Proprietà"
