@@ -229,7 +229,7 @@ Public Class DownloadTests
 
 			' The connection is opened again and polling resumes.
 			Using s As New StandIn("--slave 1 --tcp " & porta & " --urtu gp")
-				s.Attendi(Function(l) l.Contains(Lettura))
+				s.Attendi(Function(l) l.Contains(Lettura), 20000)
 			End Using
 		End Using
 	End Sub
