@@ -878,6 +878,9 @@ Public Class frmMain
   Private Sub NI_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles NI.DoubleClick
     MyBase.Show()
     Me.WindowState = mStatoFinestra
+    ' Mono raises Resize inside Show while the window still counts as minimised, and frm_Resize
+    ' hides it again: shown once more, now restored.
+    MyBase.Show()
   End Sub
 
 #End Region
