@@ -95,7 +95,11 @@ Public Class frmUpdate
         Dim downloadUri As System.Uri = Nothing
         If System.Uri.TryCreate(mAppVer.Url, System.UriKind.Absolute, downloadUri) AndAlso _
            (downloadUri.Scheme = System.Uri.UriSchemeHttp OrElse downloadUri.Scheme = System.Uri.UriSchemeHttps) Then
+#If MONO Then
+            System.Diagnostics.Process.Start("xdg-open", downloadUri.AbsoluteUri)
+#Else
             System.Diagnostics.Process.Start(downloadUri.AbsoluteUri)
+#End If
         Else
             lbl.Text = My.Resources.TestiCommon.UpdateError
         End If

@@ -90,12 +90,13 @@ Public Class AiutoTests
 		End Sub
 	End Class
 
-	''' <summary>Opens Help > Check for updates, waits for its answer and closes it; returns the label and the Download button's text (Nothing when hidden).</summary>
-	Private Function Aggiornamenti() As String()
+	''' <summary>Opens Help > Check for updates, waits for its answer, clicks Download if asked, and closes it; returns the label and the Download button's text (Nothing when hidden).</summary>
+	Private Function Aggiornamenti(Optional ByVal scarica As Boolean = False) As String()
 		Dim r As IAsyncResult = Avvia(Sub() p.Form.msAiutoUpdate.PerformClick())
 		Dim f As frmUpdate = Aperto(Of frmUpdate)()
 		p.Attendi(Function() f.lbl.Text <> TC.UpdateCheck, 15000)
 		Dim esito() As String = p.Esegui(Function() New String() {f.lbl.Text, If(f.btnDownload.Visible, f.btnDownload.Text, Nothing)})
+		If scarica Then p.Esegui(Sub() f.btnDownload.PerformClick())
 		p.Esegui(Sub() f.btnChiudi.PerformClick())
 		Fine(r)
 		Return esito
@@ -114,16 +115,35 @@ Public Class AiutoTests
 #End Region
 
 #Region "Aggiornamenti"
+	''' <summary>
+	''' The newer version is offered; Download hands the served URL to xdg-open (here one of the
+	''' test's own, first on PATH, that records its argument) and the program goes on.
+	''' </summary>
 	<Fact>
-	Public Sub CheckForUpdatesOffersTheNewerVersion()
+	Public Sub CheckForUpdatesOffersTheNewerVersionAndDownloadOpensIt()
 		p.Nuovo()
-		ConProxy(Sub()
-					 Using s As New ServerAggiornamenti(App.VersioneMaggiore, App.VersioneMinore + 1, 3)
-						 Dim esito() As String = Aggiornamenti()
-						 Assert.Equal(TC.UpdateNewVersion, esito(0))
-						 Assert.Equal("Download " & App.Descrizione & " " & App.VersioneMaggiore & "." & (App.VersioneMinore + 1).ToString("00") & " (Beta 3)", esito(1))
-					 End Using
-				 End Sub)
+		Dim cartella As String = IO.Path.Combine(IO.Path.GetTempPath, IO.Path.GetRandomFileName)
+		IO.Directory.CreateDirectory(cartella)
+		Dim opener As String = IO.Path.Combine(cartella, "xdg-open")
+		IO.File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$@"" > ""$0.tmp"" && mv ""$0.tmp"" ""$0.url""" & vbLf)
+		Process.Start("chmod", "+x """ & opener & """").WaitForExit()
+		Dim path As String = Environment.GetEnvironmentVariable("PATH")
+		Environment.SetEnvironmentVariable("PATH", cartella & ":" & path)
+		Try
+			ConProxy(Sub()
+						 Using s As New ServerAggiornamenti(App.VersioneMaggiore, App.VersioneMinore + 1, 3)
+							 Dim esito() As String = Aggiornamenti(True)
+							 Assert.Equal(TC.UpdateNewVersion, esito(0))
+							 Assert.Equal("Download " & App.Descrizione & " " & App.VersioneMaggiore & "." & (App.VersioneMinore + 1).ToString("00") & " (Beta 3)", esito(1))
+						 End Using
+					 End Sub)
+			p.Attendi(Function() IO.File.Exists(opener & ".url"))
+			Assert.Equal("http://www.vendor.example/Software/ZNET3/OPCServerIO_setup.exe", IO.File.ReadAllText(opener & ".url").Trim)
+			Assert.True(p.Esegui(Function() p.Form.Visible))
+		Finally
+			Environment.SetEnvironmentVariable("PATH", path)
+			IO.Directory.Delete(cartella, True)
+		End Try
 	End Sub
 
 	''' <summary>
