@@ -29,16 +29,26 @@ Public Class AvvioTests
 		p.Attendi(Function() p.Form.sbpOra.Text <> ora, 3000)
 	End Sub
 
+	''' <summary>The list shows the newest line first and keeps only the latest; the file keeps every line.</summary>
 	<Fact>
 	Public Sub TheLogWritesToItsFileAndList()
 		Dim riga As String = "prova di log " & System.Guid.NewGuid.ToString
+		Dim inLista As Func(Of String, Boolean) = Function(t) p.Form.LogOutput.Items.Cast(Of ListViewItem).Any(Function(i) i.SubItems(2).Text = t)
 		p.Esegui(Sub() modMain.Logger.WriteInfo(riga))
-		p.Attendi(Function() p.Form.LogOutput.Items.Cast(Of ListViewItem).Any(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Any(Function(s) s.Text = riga)))
-		' Newest first.
-		Assert.Contains(riga, p.Esegui(Function() p.Form.LogOutput.Items(0).SubItems(2).Text))
+		p.Attendi(Function() inLista(riga))
+		Assert.Equal(riga, p.Esegui(Function() p.Form.LogOutput.Items(0).SubItems(2).Text))
+		p.Esegui(Sub()
+					 For i As Integer = 1 To 600
+						 modMain.Logger.WriteInfo(riga & " " & i)
+					 Next
+					 Assert.InRange(p.Form.LogOutput.Items.Count, 1, 600)
+					 Assert.False(inLista(riga))
+					 Assert.Equal(riga & " 600", p.Form.LogOutput.Items(0).SubItems(2).Text)
+				 End Sub)
 		Using r As New StreamReader(New FileStream(modMain.FileLog, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
 			Dim testo As String = r.ReadToEnd
-			Assert.Contains(riga, testo)
+			Assert.Contains(vbTab & riga & vbLf, testo.Replace(vbCrLf, vbLf))
+			Assert.Contains(riga & " 600", testo)
 			' The run started with the log's own line.
 			Assert.Contains(vbTab & "Info" & vbTab & "Log - Debug", testo)
 		End Using

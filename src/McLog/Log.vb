@@ -5,7 +5,8 @@ Namespace McLog
 
 	''' <summary>
 	''' Writes each message, by level, to a log file (appended, one dated line per message) and
-	''' to a three-column Details ListView (time, level, message). Safe to call from any thread.
+	''' to a three-column Details ListView (time, level, message) that keeps the latest lines. Safe
+	''' to call from any thread.
 	''' </summary>
 	Public Class Log
 		Implements IDisposable
@@ -13,6 +14,8 @@ Namespace McLog
 		Private Const FormatoFile As String = "yyyy-MM-dd HH:mm:ss.fff"
 		Private Const FormatoDataOra As String = "dd/MM/yyyy HH:mm:ss"
 		Private Const FormatoOra As String = "HH:mm:ss"
+		' Lines kept in the ListView, the oldest go: under Mono each line added costs more the longer the list.
+		Private Const RigheLista As Integer = 500
 
 		' First line of each run and title of the settings dialog.
 		Private mNome As String
@@ -121,6 +124,7 @@ Namespace McLog
 			Else
 				lv.Items.Add(item)
 			End If
+			If lv.Items.Count > RigheLista Then lv.Items.RemoveAt(If(mOrdineLVInvertito, RigheLista, 0))
 		End Sub
 #End Region
 
