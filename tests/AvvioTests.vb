@@ -29,6 +29,27 @@ Public Class AvvioTests
 		p.Attendi(Function() p.Form.sbpOra.Text <> ora, 3000)
 	End Sub
 
+	''' <summary>Minimised under a window manager, the window hides to the tray; one double click on the icon brings it back.</summary>
+	<Fact>
+	Public Sub OneDoubleClickOnTheTrayIconRestoresTheMinimisedWindow()
+		Using wm As Process = Process.Start(New ProcessStartInfo("openbox") With {.UseShellExecute = False})
+			Try
+				' Asked until openbox, starting, takes the request.
+				p.Attendi(Function()
+							  If p.Form.Visible Then p.Form.WindowState = FormWindowState.Minimized
+							  Return Not p.Form.Visible
+						  End Function)
+				Dim doppioClic = GetType(NotifyIcon).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+				p.Esegui(Sub() doppioClic.Invoke(p.Form.NI, {EventArgs.Empty}))
+				p.Attendi(Function() p.Form.WindowState = FormWindowState.Normal)
+				Threading.Thread.Sleep(1000)
+				Assert.True(p.Esegui(Function() p.Form.Visible AndAlso p.Form.WindowState = FormWindowState.Normal))
+			Finally
+				wm.Kill()
+			End Try
+		End Using
+	End Sub
+
 	''' <summary>The list shows the newest line first and keeps only the latest; the file keeps every line.</summary>
 	<Fact>
 	Public Sub TheLogWritesToItsFileAndList()

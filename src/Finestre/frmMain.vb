@@ -876,11 +876,12 @@ Public Class frmMain
 #Region "NotifyIcon"
 
   Private Sub NI_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles NI.DoubleClick
+    ' Under Mono the window counts as minimised until the window manager answers, and frm_Resize
+    ' would hide it again inside Show: it is left out until the window is restored.
+    RemoveHandler MyBase.Resize, AddressOf frm_Resize
     MyBase.Show()
     Me.WindowState = mStatoFinestra
-    ' Mono raises Resize inside Show while the window still counts as minimised, and frm_Resize
-    ' hides it again: shown once more, now restored.
-    MyBase.Show()
+    AddHandler MyBase.Resize, AddressOf frm_Resize
   End Sub
 
 #End Region
