@@ -3,7 +3,7 @@ Friend Module AssemblyVersion
     Public Const Company As String = "Dratefen"
     Public Const CompanyFull As String = "Dratefen S.r.l."
     Private Const mCopyright As String = "Copyright © 2003-2016"
-    Public Const Copyright As String = mCopyright & CompanyFull
+    Public Const Copyright As String = mCopyright & " " & CompanyFull
     Public Const Applicazione As String = "OPC Server IO"
     Public Const Version As String = "2.08.0.0"
     Public Const GUID = "357CE9F5-CA5D-4407-A1EF-31CE3065615E"

@@ -171,7 +171,7 @@ Public Class Configuration
 	End Function
 
 	Public Function TipoDatiFindByIDTipoPLCIDTipoArea(ByVal tipoPLC As Integer, ByVal area As Integer) As DefinitionDS.TipoDatiRow()
-		Return DirectCast(mDefinition.TipoDati.Select("IDTipoPLC=" + tipoPLC.ToString + "AND IDArea=" + area.ToString), DefinitionDS.TipoDatiRow())
+		Return DirectCast(mDefinition.TipoDati.Select("IDTipoPLC=" + tipoPLC.ToString + " AND IDArea=" + area.ToString), DefinitionDS.TipoDatiRow())
 	End Function
 
 	Public Enum Lingue As Integer

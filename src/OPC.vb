@@ -183,8 +183,12 @@ Module OPC
                     If disp IsNot Nothing Then
                         Dim handle As Integer = disp.GetHandleOPC(nomi(2))
                         Dim val As New Object
-                        ReadTag(handle, val)
-                        If handle <> -1 Then SuspendTagUpdates(handle, False)
+                        If handle = -1 Then
+                            Logger.WriteError(My.Resources.TestiCommon.StrOPCitemFormat(item))
+                        Else
+                            ReadTag(handle, val)
+                            SuspendTagUpdates(handle, False)
+                        End If
                     End If
                 Case 2
                     Dim conn As Driver.Connessione = Driver.modConnessioni.ConnessioneDalNome(nomi(0))
@@ -279,8 +283,8 @@ Module OPC
         Dim ret As Integer
         UninitWTOPCsvr()
         ret = UpdateRegistry(Configurazione.App.GUID.ToByteArray()(0), "Landador." + Configurazione.App.Nome, Configurazione.App.Descrizione, Configurazione.App.Path)
+        InitWTOPCsvr(Configurazione.App.GUID.ToByteArray()(0), mOPCServerRate)
         If ret <> 0 Then
-            InitWTOPCsvr(Configurazione.App.GUID.ToByteArray()(0), mOPCServerRate)
             Return True
         Else
             Return False
@@ -330,25 +334,29 @@ Module OPC
         Dim v1 As Driver.Variabile
         Dim v2 As Driver.VariabileOPC
 
-        For i = 1 To mOPCItemsCollection.Count
-            v1 = TryCast(mOPCItemsCollection.Item(1), Driver.Variabile)
+        For i = mOPCItemsCollection.Count To 1 Step -1
+            v1 = TryCast(mOPCItemsCollection.Item(i), Driver.Variabile)
             If v1 IsNot Nothing Then
                 RemoveOPCItem(v1)
             Else
-                v2 = TryCast(mOPCItemsCollection.Item(1), Driver.VariabileOPC)
+                v2 = TryCast(mOPCItemsCollection.Item(i), Driver.VariabileOPC)
                 If v2 IsNot Nothing Then RemoveOPCItem(v2)
             End If
         Next
+        ' Items whose tag was never created (handle 0 or less) are not removed above.
+        mOPCItemsCollection.Clear()
         Driver.modConnessioni.AddOPCItems()
     End Sub
 
     Dim mOPCItemsCollection As New Collection
 
     Private Function variabileFromHandle(ByVal handle As Integer) As Driver.Variabile
+        If Not mOPCItemsCollection.Contains(CStr(handle)) Then Return Nothing
         Return TryCast(mOPCItemsCollection.Item(CStr(handle)), Driver.Variabile)
     End Function
 
     Private Function variabileOPCFromHandle(ByVal handle As Integer) As Driver.VariabileOPC
+        If Not mOPCItemsCollection.Contains(CStr(handle)) Then Return Nothing
         Return TryCast(mOPCItemsCollection.Item(CStr(handle)), Driver.VariabileOPC)
     End Function
 

@@ -32,9 +32,9 @@ Public Class ProjectOptions
       ' WriteToIni saves this combined result, so a flag set without credentials is stored as
       ' False.
       Return (mGetConnectionIPAddress AndAlso _
-          FTPServer IsNot String.Empty AndAlso _
-          FTPUser IsNot String.Empty AndAlso _
-          FTPPassword IsNot String.Empty)
+          FTPServer <> String.Empty AndAlso _
+          FTPUser <> String.Empty AndAlso _
+          FTPPassword <> String.Empty)
     End Get
     Set(ByVal value As Boolean)
       mGetConnectionIPAddress = value

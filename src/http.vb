@@ -253,7 +253,8 @@ Public Class Http
 
     ''' <summary>
     ''' This only aborts before the response is being read. Once convertStreamToString sets
-    ''' mReading, calls do nothing, and before the first request mReq is Nothing.
+    ''' mReading, calls do nothing until the next request, and before the first request mReq is
+    ''' Nothing.
     ''' </summary>
     Public Sub Abort()
         ' non devo modificare l'oggetto durante la lettura della risposta
@@ -269,6 +270,7 @@ Public Class Http
     Private Function getHttpStream(ByVal url As String) As Stream
 
         mRes = Nothing
+        mReading = False
 
         ' mReq is kept in a field so Abort, called from another thread, can reach the request in
         ' flight.
@@ -289,7 +291,9 @@ Public Class Http
             ' Error: 404 - Not Found".
             If ex.Status = WebExceptionStatus.ProtocolError Then
                 mRes = CType(ex.Response, HttpWebResponse)
-                Throw New Exception("Protocol Error: " & CStr(CInt(mRes.StatusCode)) & " - " & mRes.StatusDescription)
+                Dim msg As String = "Protocol Error: " & CStr(CInt(mRes.StatusCode)) & " - " & mRes.StatusDescription
+                mRes.Close()
+                Throw New Exception(msg)
             ElseIf ex.Status = WebExceptionStatus.Timeout Then
                 Throw New Exception(My.Resources.TestiCommon.Timeout)
             ElseIf ex.Status = WebExceptionStatus.RequestCanceled Then

@@ -15,7 +15,8 @@ Public Class DownloadTests
 
 	''' <summary>
 	''' Opens a project of one TCP connection a device, each with one polled holding register, and
-	''' starts the driver. dispositivi: "name flag port" (flag uRTU_GP or uRTU_PC).
+	''' starts the driver. dispositivi: "name flag port [retries]" (flag uRTU_GP or uRTU_PC); with
+	''' retries, the connection also has D2, at an address nobody answers, with that many retries.
 	''' </summary>
 	Private Sub Avvia(ByVal cartella As String, ByVal ParamArray dispositivi() As String)
 		p.Nuovo()
@@ -24,9 +25,11 @@ Public Class DownloadTests
 		For i As Integer = 0 To dispositivi.Length - 1
 			Dim d() As String = dispositivi(i).Split(" "c)
 			righe.AddRange({"[Connessione" & i & "]", "Name=C" & d(0), "ConnType=0", "RemoteHost=127.0.0.1",
-				"RemotePort=" & d(2), "WatchTime=1", "NumDisp=1",
+				"RemotePort=" & d(2), "WatchTime=1", "NumDisp=" & If(d.Length > 3, 2, 1),
 				"[Dispositivo" & i & "-0]", "Name=" & d(0), "Address=1", "Timeout=300", "Retries=1", "WatchTime=1", d(1) & "=True", "NumVar=1",
 				"[Variabile" & i & "-0-0]", "Name=V1", "Type=4", "Address=1", "DataType=1"})
+			If d.Length > 3 Then righe.AddRange({"[Dispositivo" & i & "-1]", "Name=D2", "Address=2", "Timeout=1000", "Retries=" & d(3), "NumVar=1",
+				"[Variabile" & i & "-1-0]", "Name=V1", "Type=4", "Address=1", "DataType=1"})
 		Next
 		Dim file As String = Path.Combine(Path.GetTempPath(), "download" & System.Guid.NewGuid.ToString("N") & AssemblyVersion.ProjectExtension)
 		IO.File.WriteAllText(file, String.Join(vbLf, righe))
@@ -203,7 +206,9 @@ Public Class DownloadTests
 		Dim porta As Integer = PortaLibera()
 		Using opc As New ClienteOPC
 			Using s As New StandIn("--slave 1 --tcp " & porta & " --urtu gp")
-				Avvia(cartella, "GP uRTU_GP " & porta)
+				' The download starts after D2's second request: two retries counted, more than GP's one.
+				Avvia(cartella, "GP uRTU_GP " & porta & " 3")
+				Finche(Function() s.Righe.Count(Function(l) l.Contains("-00-06-02-03-")) >= 2)
 				' The whole of file 1 (65536 records) is asked for; the device stops answering.
 				Assert.Equal("ok", opc.Comando("write CGP.GP.RecordNumber 0"))
 				Assert.Equal("ok", opc.Comando("write CGP.GP.DownloadCmd 1"))

@@ -469,6 +469,8 @@ Public Class EditingTests
 			p.Dialogo(Of frmConnessioni)(Sub() p.Form.msEditProprietà.PerformClick(),
 				Sub(f)
 					Assert.False(f.txtNome.Enabled OrElse f.txtRemoteHost.Enabled OrElse f.txtRemotePort.Enabled OrElse f.cmbTipoConnessione.Enabled)
+					' Apply does not write the modem settings either.
+					Assert.False(f.txtModemTelephon.Enabled OrElse f.txtModemMaxTime.Enabled)
 					f.txtWatchTime.Value = 45
 					f.btnOK.PerformClick()
 				End Sub)

@@ -123,6 +123,12 @@ Public Class ProgettoTests
 		Assert.Contains("AppName=OPC Server IO", IO.File.ReadAllText(nuovo))
 		Assert.EndsWith(nuovo, p.Esegui(Function() p.Form.Text))
 		Assert.Equal(nuovo, FileRecenti()(0))
+
+		' A recent project opened over a modified one asks once: No opens it.
+		Dim altro As String = Progetto()
+		p.Esegui(Sub() modMain.SetModificato())
+		Modali(Recente(altro), Sub() Rispondi(DialogResult.No))
+		Assert.EndsWith(altro, p.Esegui(Function() p.Form.Text))
 	End Sub
 
 	<Fact>
@@ -146,6 +152,12 @@ Public Class ProgettoTests
 			Assert.Equal(AssemblyVersion.Name & ":OK", RispostaA(Recente(Progetto(generale)), DialogResult.OK))
 			NuovoVuoto()
 		Next
+		' Two connections of one name stop the read inside the tree's update; the next project shows.
+		Dim doppio As String = Progetto()
+		IO.File.WriteAllText(doppio, IO.File.ReadAllText(doppio).Replace("NumConn=1", "NumConn=2") & vbLf & "[Connessione1]" & vbLf & "Name=C")
+		RispostaA(Recente(doppio), DialogResult.OK)
+		p.Esegui(Recente(vecchio))
+		Assert.True(p.Esegui(Function() p.Form.TV.Nodes(0).IsVisible))
 	End Sub
 
 	Private Function RispostaA(ByVal azione As Action, ByVal risposta As DialogResult) As String

@@ -349,10 +349,11 @@ Namespace Driver
                     If Me.mStato = modDefinizioni.StatoEnum.Connesso Then
                         Dim d As Dispositivo = mDownloadDisp
                         Logger.WriteTrace(My.Resources.TestiCommon.ConnessioneTimeOutFormat(Me.Nome, d.Nome, Me.mRetry.ToString))
-                        ' During a download the retry limit is matched with "=". A device that
-                        ' gives up ends the whole download with a timeout error, and the records
-                        ' received so far are still written.
-                        If Me.mRetry = d.Retries Then
+                        ' As in polling, the retry limit is matched with ">=": the count may come
+                        ' from the polling retries of another device. A device that gives up ends
+                        ' the whole download with a timeout error, and the records received so far
+                        ' are still written.
+                        If Me.mRetry >= d.Retries Then
                             Me.mRetry = 0
                             d.Online = False
                             d.ImpostaStato(modDefinizioni.StatoEnum.Errore)

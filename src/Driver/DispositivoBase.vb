@@ -135,9 +135,11 @@ Namespace Driver
                             'Sovrascrive la vecchia variabile
                             Dim v As Variabile = Me.VariabileDalNome(var.Nome)
                             ' The old variable is removed by its own Key. The loop then rechecks
-                            ' the name before adding.
-                            Variabili.Remove(v.Key)
-                            OPC.RemoveOPCItem(v)
+                            ' the name before adding; the reserved Refresh has none to remove.
+                            If v IsNot Nothing Then
+                                Variabili.Remove(v.Key)
+                                OPC.RemoveOPCItem(v)
+                            End If
                         Case DialogResult.Ignore
                             Return DialogResult.Ignore
                         Case DialogResult.Abort

@@ -732,11 +732,11 @@ Public Module DriverProtocollo
         indexRisposta += 2
         For indexCont = 0 To number - 1
             ' Each file's buffer must already hold at least Length * 2 bytes. Stepping uses
-            ' files(0).Length, so offsets only line up when every file read has that same Length.
+            ' files(startIndex).Length, the record length the request asked for.
             Array.Copy(bytRisposta, indexRisposta, files(startIndex + indexCont).Bytes, 0, files(startIndex + indexCont).Length * 2)
 
             ' Ognuno avanza in base alla lunghezza del primo
-            indexRisposta += 2 * files(0).Length
+            indexRisposta += 2 * files(startIndex).Length
         Next
     End Sub
 

@@ -172,7 +172,7 @@ Public Class frmConnessioni
         End If
         txtNome.Focus()
 
-        ' With the driver running, the name and line settings stay locked.
+        ' With the driver running, the name, line and modem settings stay locked.
         If DriverAvviato Then
             txtNome.Enabled = False
             txtRemoteHost.Enabled = False
@@ -184,6 +184,9 @@ Public Class frmConnessioni
             cmbStopBits.Enabled = False
             cmbParità.Enabled = False
             chkIsGPRS.Enabled = False
+            chkModemEnabled.Enabled = False
+            txtModemMaxTime.Enabled = False
+            txtModemTelephon.Enabled = False
         Else
             'Init Porte COM aperte
             For i As Integer = 1 To MAX_PORT_NUM

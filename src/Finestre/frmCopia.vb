@@ -45,9 +45,10 @@ Public Class frmCopia
     ''' title bar gives Cancel.
     ''' </summary>
     Overloads Shared Function ShowFormCopia(ByVal var As Driver.Variabile, ByVal compatible As Boolean) As DialogResult
-        Dim newForm As New Landador.Finestre.frmCopia
-        newForm.Init(var, compatible)
-        Return newForm.ShowDialog()
+        Using newForm As New Landador.Finestre.frmCopia
+            newForm.Init(var, compatible)
+            Return newForm.ShowDialog()
+        End Using
     End Function
 
     Private Sub btnRinomina_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRinomina.Click
@@ -89,8 +90,8 @@ Public Class frmCopia
         ' Overwrite also needs a valid name in the box.
         btnSovrascrivi.Enabled = nuovoIsOK AndAlso mCompatible
         ' Keeping the clashing name would clash again, so rename needs a valid name that differs
-        ' from the current one.
-        btnRinomina.Enabled = nuovoIsOK AndAlso (mVariabile.Nome <> txtNome.Text) AndAlso mCompatible
+        ' from the current one; an incompatible variable can be kept only under a new name.
+        btnRinomina.Enabled = nuovoIsOK AndAlso (mVariabile.Nome <> txtNome.Text)
 
     End Sub
 

@@ -60,12 +60,13 @@ Namespace Finestre
                 applicaDriverAvviato()
             ElseIf mNuova Then
                 mDispositivo = mConnessione.AggiungiDispositivo(getNewDisp)
-                ' The tree node is selected only when AggiungiDispositivo returned a device.
+                ' The tree node is selected only when AggiungiDispositivo returned a device;
+                ' without one the dialog stays on a new device.
                 If Not mDispositivo Is Nothing Then
                     'SelectNode
                     mDispositivo.TreeView.SelectedNode = mDispositivo
                 End If
-                mNuova = False
+                mNuova = mDispositivo Is Nothing
             Else 'Variabile esistente
                 With mDispositivo
                     Dim mvar As Variabile

@@ -63,6 +63,7 @@ Public Class frmMain
       Select Case MsgBox(Testi.TestiComuni.ProgettoModificato, MsgBoxStyle.Information Or MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore)
         Case MsgBoxResult.Cancel : Exit Sub
         Case MsgBoxResult.Yes : msFileSalva_Click(Nothing, Nothing)
+        Case MsgBoxResult.No : modMain.ResetModificato()
       End Select
     End If
     fileNuovo()
@@ -1168,7 +1169,7 @@ Public Class frmMain
         'lettura numDriver
         For i = 0 To .LeggiChiave("NumConn", 0) - 1
           ' BeginUpdate and EndUpdate pair up once per connection. An exception between them goes
-          ' to the Catch below.
+          ' to the Catch below, which ends the update.
           tvw.BeginUpdate()
           'lettura strutture connessioni
           conn = Connessione.ReadFromIni(ini, i)
@@ -1206,6 +1207,7 @@ Public Class frmMain
       aggiornaFileRecenti(file)
       Return True
     Catch ex As Exception
+      tvw.EndUpdate()
       Logger.WriteError(ex.Message)
       MessageBox.Show(My.Resources.TestiCommon.ErrorReadFile, AssemblyVersion.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
       Return False
