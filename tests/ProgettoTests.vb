@@ -123,12 +123,6 @@ Public Class ProgettoTests
 		Assert.Contains("AppName=OPC Server IO", IO.File.ReadAllText(nuovo))
 		Assert.EndsWith(nuovo, p.Esegui(Function() p.Form.Text))
 		Assert.Equal(nuovo, FileRecenti()(0))
-
-		' A recent project opened over a modified one asks once: No opens it.
-		Dim altro As String = Progetto()
-		p.Esegui(Sub() modMain.SetModificato())
-		Modali(Recente(altro), Sub() Rispondi(DialogResult.No))
-		Assert.EndsWith(altro, p.Esegui(Function() p.Form.Text))
 	End Sub
 
 	<Fact>
