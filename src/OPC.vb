@@ -182,10 +182,10 @@ Module OPC
                     Dim disp As Driver.Dispositivo = conn.DispositivoDalNome(nomi(1))
                     If disp IsNot Nothing Then
                         Dim handle As Integer = disp.GetHandleOPC(nomi(2))
-                        Dim val As New Object
                         If handle = -1 Then
                             Logger.WriteError(My.Resources.TestiCommon.StrOPCitemFormat(item))
                         Else
+                            Dim val As New Object
                             ReadTag(handle, val)
                             SuspendTagUpdates(handle, False)
                         End If
