@@ -339,6 +339,8 @@ Public Class ProgettoTests
 			Dim testo As String = Nothing
 			Dim inizio As DateTime = Now
 			Modali(Sub() p.Form.msFileEsci.PerformClick(), Sub() testo = Rispondi(DialogResult.No))
+			' The client leaves only once the answer has cleared the closing flag, not while the box closes.
+			p.Attendi(Function() Not modMain.Chiusura)
 			Assert.Equal(Global.Landador.My.Resources.TestiCommon.strOPCServer3 & ":Yes No", testo)
 			Assert.True((Now - inizio).TotalSeconds >= 4, "the clients were not given time to leave")
 			' The client was asked to disconnect; it stayed, and the program too.
