@@ -284,6 +284,12 @@ Module OPC
         UninitWTOPCsvr()
         ret = UpdateRegistry(Configurazione.App.GUID.ToByteArray()(0), "Landador." + Configurazione.App.Nome, Configurazione.App.Descrizione, Configurazione.App.Path)
         InitWTOPCsvr(Configurazione.App.GUID.ToByteArray()(0), mOPCServerRate)
+        ' The new init has no callbacks or tags of its own: they are set up again as in OPC_Init.
+        EnableWriteNotification(WriteCallbackPtr, True)
+        EnableDisconnectNotification(DisconnectCallbackPtr)
+        EnableUnknownItemNotification(UnknownItemCallbackPtr)
+        EnableItemRemovalNotification(ItemRemovedCallbackPtr)
+        ClearOPCCollection()
         If ret <> 0 Then
             Return True
         Else
