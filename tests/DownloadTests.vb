@@ -253,8 +253,9 @@ Public Class DownloadTests
 		Assert.Equal("05-14-07-06-00-01-9C-3B-00-02", BitConverter.ToString(rtu, 0, 10))
 		Assert.Equal(DriverCommon.CRC(rtu, 10), rtu.Skip(10).ToArray)
 
-		' A reply of three records of two registers fills files 5 to 7; serial data starts 6 bytes
-		' earlier than TCP data.
+		' A reply of three records of two registers fills files 5 to 7, stepped by their own length
+		' and not by that of file 0; serial data starts 6 bytes earlier than TCP data.
+		files(0) = New DriverProtocollo.FileModbus(1, 39995, 1)
 		Dim dati() As Byte = {13, 6, 0, 1, 0, 2, 0, 3, 255, 254, 0, 5, 0, 6}
 		DriverProtocollo.ValoreRegistri2(TipiConnessione.ConnTCP, files, 5, 3, New Byte() {0, 1, 0, 0, 0, 17, 5, 20, 14}.Concat(dati).ToArray)
 		Assert.Equal(New UShort() {1, 2, 3, 65534, 5, 6}, {files(5).RegisterUValue(0), files(5).RegisterUValue(1), files(6).RegisterUValue(0), files(6).RegisterUValue(1), files(7).RegisterUValue(0), files(7).RegisterUValue(1)})
