@@ -44,7 +44,7 @@ Public Class ComparaVariabile
                 VS1 = CType(First, Variabile).Nome
                 VS2 = CType(Second, Variabile).Nome
                 ' String.CompareTo compares culture-sensitively, not ordinally.
-                Res = VS1.ToString.CompareTo(VS2.ToString)
+                Res = VS1.CompareTo(VS2)
 
             Case TipoComparazione.Tipo
                 Dim VI1, VI2 As Integer
@@ -76,14 +76,13 @@ Public Class ComparaVariabile
                 VS1 = CType(First, Variabile).IndirizzoCompare
                 VS2 = CType(Second, Variabile).IndirizzoCompare
                 ' Addresses are compared as text, so the order is textual rather than numeric.
-                Res = VS1.ToString.CompareTo(VS2.ToString)
+                Res = VS1.CompareTo(VS2)
         End Select
 
         If mAscendente Then
             Return Res
         Else
-            ' Equivalent to -Res, which reverses the order for descending sorts.
-            Return Res - 2 * Res
+            Return -Res
         End If
     End Function
 

@@ -226,13 +226,13 @@ Namespace Driver
             Try
                 ' Share of the 30 s window not spent idle. For example, 6000 ms idle gives (30000
                 ' - 6000) / 30000 = 80.00%.
-                Dim i As Double = (Me.tmrOccupazioneConn.Interval - Me.mTempoInattivita) / Me.tmrOccupazioneConn.Interval
+                Dim occupazione As Double = (Me.tmrOccupazioneConn.Interval - Me.mTempoInattivita) / Me.tmrOccupazioneConn.Interval
                 ' Busy milliseconds per command, e.g. 24000 / 120 = 200.00. With no commands the
                 ' floating-point division gives Infinity or NaN instead of throwing.
-                Dim j As Double = (Me.tmrOccupazioneConn.Interval - Me.mTempoInattivita) / Me.mNumComandi
+                Dim tempoMedioPerComando As Double = (Me.tmrOccupazioneConn.Interval - Me.mTempoInattivita) / Me.mNumComandi
 
-                Logger.WriteTrace(My.Resources.TestiCommon.OccupazioneConnessione_ElapsedFormat(Me.Nome, Format(i, "0.00%")))
-                Logger.WriteTrace(My.Resources.TestiCommon.OccupazioneConnessione_Elapsed2Format(Me.Nome, Format(j, "0.00")))
+                Logger.WriteTrace(My.Resources.TestiCommon.OccupazioneConnessione_ElapsedFormat(Me.Nome, Format(occupazione, "0.00%")))
+                Logger.WriteTrace(My.Resources.TestiCommon.OccupazioneConnessione_Elapsed2Format(Me.Nome, Format(tempoMedioPerComando, "0.00")))
                 ' Both counters restart so each log line covers one 30 s window.
                 Me.mTempoInattivita = 0
                 Me.mNumComandi = 0
@@ -634,7 +634,7 @@ Namespace Driver
                         ' A device with no variables is set offline and in Errore, and
                         ' pollingDispositivo skips offline devices.
                         If d.Variabili.Count = 0 Then
-                            Logger.WriteError(My.Resources.TestiCommon.InitPolling2Format(CType(Me.Dispositivi.Item(i), Dispositivo).Nome))
+                            Logger.WriteError(My.Resources.TestiCommon.InitPolling2Format(d.Nome))
                             d.ImpostaStato(modDefinizioni.StatoEnum.Errore)
                             d.Online = False
                         Else
@@ -777,17 +777,17 @@ Namespace Driver
 
 
                 ' The cursor is stored here because index is reused below for NumeroElementi
-                ' results and no longer points at d1 after that loop.
+                ' results and no longer points at primaVar after that loop.
                 Me.mVariabiliCorrenti(Me.mDispositivoCorrente) = index
-                Dim d1 As Variabile = v
+                Dim primaVar As Variabile = v
 
-                Me.mNumElem = DriverProtocollo.ElementiPerTipoDato(d1.TipoDati)
+                Me.mNumElem = DriverProtocollo.ElementiPerTipoDato(primaVar.TipoDati)
 
                 Me.mNumVariabili = 1
 
-                If d1.Scrivi Then
+                If primaVar.Scrivi Then
                     Try
-                        Me.mBytComando = DriverProtocollo.ComandoScrittura(Me.mTipoConnessione, d1, CByte(d.Indirizzo), Me.contatore_TCPIP)
+                        Me.mBytComando = DriverProtocollo.ComandoScrittura(Me.mTipoConnessione, primaVar, CByte(d.Indirizzo), Me.contatore_TCPIP)
                     Catch ex As Exception
                         Logger.WriteException(ex.ToString)
                         Me.mBytComando = Nothing
@@ -800,11 +800,11 @@ Namespace Driver
                     For iVar As Integer = Me.mVariabiliCorrenti(Me.mDispositivoCorrente) + 1 To nVar - 1
                         v = CType(list.GetByIndex(iVar), Variabile)
 
-                        Dim condizione1 As Boolean = v.Tipo = d1.Tipo AndAlso v.Stato <> modDefinizioni.StatoEnum.Errore
+                        Dim condizione1 As Boolean = v.Tipo = primaVar.Tipo AndAlso v.Stato <> modDefinizioni.StatoEnum.Errore
                         Dim condizione2 As Boolean = v.Scrivi
                         If condizione1 = False OrElse condizione2 Then Exit For
 
-                        index = DriverProtocollo.NumeroElementi(d1, v, DriverProtocollo.ByteToElementi(d1.Tipo, d.MaxByteData))
+                        index = DriverProtocollo.NumeroElementi(primaVar, v, DriverProtocollo.ByteToElementi(primaVar.Tipo, d.MaxByteData))
 
                         If index = 0 Then
                             Exit For
@@ -815,7 +815,7 @@ Namespace Driver
                     Next iVar
 
                     Try
-                        Me.mBytComando = DriverProtocollo.ComandoLettura(Me.mTipoConnessione, d1, CByte(d.Indirizzo), Me.contatore_TCPIP, Me.mNumElem)
+                        Me.mBytComando = DriverProtocollo.ComandoLettura(Me.mTipoConnessione, primaVar, CByte(d.Indirizzo), Me.contatore_TCPIP, Me.mNumElem)
                     Catch ex As Exception
                         Logger.WriteException(ex.ToString)
                         Me.mBytComando = Nothing
@@ -841,9 +841,9 @@ Namespace Driver
                         If Not (DirectCast(Me.mConn, TCP).SocketConnected) Then
                             Logger.WriteError(Me.Nome & ": Socket disconnected!")
                             ' Fare un reset sulla variabile che non può essere scritta perchè non è collegato.
-                            If d1.InScrittura Then
-                                d1.InScrittura = False
-                                d1.Scrivi = True
+                            If primaVar.InScrittura Then
+                                primaVar.InScrittura = False
+                                primaVar.Scrivi = True
                             End If
                             Me.Disconnetti()
                             Me.Connetti()
@@ -1217,8 +1217,8 @@ Namespace Driver
         End Function
         Private Sub setVariableIPAddress()
             If Me.TipoConnessione = TipiConnessione.ConnTCP AndAlso Me.IsGPRS Then
-                Dim ris As New System.Text.RegularExpressions.Regex(RegularExpressions.RegExp.GetPattern(RegularExpressions.RegExp.Patterns.HostNamePattern))
-                If ris.IsMatch(Me.HostRemoto) Then
+                Dim reIp As New System.Text.RegularExpressions.Regex(RegularExpressions.RegExp.GetPattern(RegularExpressions.RegExp.Patterns.HostNamePattern))
+                If reIp.IsMatch(Me.HostRemoto) Then
                     Dim str() As String = Me.HostRemoto.Split(New Char() {"."c}, StringSplitOptions.None)
                     Dim value As UInt32 = CUInt(str(0))
                     value = (value << 8) + CUInt(str(1))
@@ -1448,7 +1448,7 @@ Namespace Driver
                 ini.ScriviChiave(chModemTelephon, Me.ModemTelephon)
                 ini.ScriviChiave(chModemTimeout, Me.ModemTimeout)
                 ini.ScriviChiave(chDesc, Me.Descrizione)
-                ini.ScriviChiave("NumDisp", Me.Dispositivi.Count)
+                ini.ScriviChiave(chNumDisp, Me.Dispositivi.Count)
                 ini.Sezione = old
                 Dim i As Integer
                 For i = 0 To Me.Dispositivi.Count - 1
@@ -1466,15 +1466,15 @@ Namespace Driver
                 Dim c As New Connessione
                 With c
                     .Nome = ini.LeggiChiave(chName, "Conn" & DriverCommon.GetID())
-                    .TipoConnessione = CType(ini.LeggiChiave(chConnType, 2), TipiConnessione)
+                    .TipoConnessione = CType(ini.LeggiChiave(chConnType, CInt(TipiConnessione.ConnCOM)), TipiConnessione)
                     .PortaRemota = ini.LeggiChiave(chRemotePort, 502)
                     .HostRemoto = ini.LeggiChiave(chRemoteHost, "Server")
                     .WatchTime = ini.LeggiChiave(chWatchTime, 30)
                     .Delay = ini.LeggiChiave(chDelay, 0)
                     .BaudRate = ini.LeggiChiave(chBaudRate, 4)
                     .DataBits = ini.LeggiChiave(chDataBits, 8)
-                    .StopBits = CType(ini.LeggiChiave(chStopBits, 0), StopBitEnum)
-                    .Parità = CType(ini.LeggiChiave(chParity, 0), ParityEnum)
+                    .StopBits = CType(ini.LeggiChiave(chStopBits, CInt(StopBitEnum.One)), StopBitEnum)
+                    .Parità = CType(ini.LeggiChiave(chParity, CInt(ParityEnum.None)), ParityEnum)
                     .PortaCOM = ini.LeggiChiave(chCOMPort, 1)
                     ' The default is the field initialiser, 1.
                     .ReadIntervalTimeout = ini.LeggiChiave(chReadIntervalTimeout, c.ReadIntervalTimeout)

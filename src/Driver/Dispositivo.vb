@@ -248,15 +248,15 @@ Namespace Driver
                 ini.ScriviChiave(chEnableRefreshTime, mEnableRefreshTime)
                 ini.ScriviChiave(ch_uRTU_GP, mIs_uRTU_GP)
                 ini.ScriviChiave(ch_uRTU_PC, mIs_uRTU_PC)
-                ini.ScriviChiave("NumVar", Me.Variabili.Count)
+                ini.ScriviChiave(chNumVar, Me.Variabili.Count)
                 ' The caller's section is restored before the variables are written, so each
                 ' Variabile starts from it.
                 ini.Sezione = iniSezOld
 
-                Dim e As Integer
+                Dim iVar As Integer
                 ' Indices follow SortedList key order, not insertion order.
-                For e = 0 To Variabili.Count - 1
-                    CType(Variabili.GetByIndex(e), Variabile).WriteToIni(ini, iConn, iDisp, e)
+                For iVar = 0 To Variabili.Count - 1
+                    CType(Variabili.GetByIndex(iVar), Variabile).WriteToIni(ini, iConn, iDisp, iVar)
                 Next
             End If
         End Sub

@@ -501,11 +501,11 @@ Public Module DriverProtocollo
                             ' gives byte 1, bit 2.
                             Dim x As Integer = indexValore \ 8
                             Dim z As Integer = indexValore Mod 8
-                            Dim updateInDataSet As Boolean = Landador.Utils.Converter.GetBit(bytValore(x), z)
+                            Dim valoreBit As Boolean = Landador.Utils.Converter.GetBit(bytValore(x), z)
                             ' Not has lower precedence than =, so this tests whether the read bit
                             ' differs from the stored value.
-                            If Not Setting.UpdateValueOnlyOnChange OrElse variabili(indexCont).ToUpdate OrElse Not updateInDataSet = CType(variabili(indexCont).Valore, Boolean) Then
-                                variabili(indexCont).Valore = updateInDataSet
+                            If Not Setting.UpdateValueOnlyOnChange OrElse variabili(indexCont).ToUpdate OrElse Not valoreBit = CType(variabili(indexCont).Valore, Boolean) Then
+                                variabili(indexCont).Valore = valoreBit
                                 variabili(indexCont).ImpostaStato(StatoEnum.Connesso)
                             Else
                                 variabili(indexCont).SetLastReadTime()
@@ -717,8 +717,6 @@ Public Module DriverProtocollo
     Public Sub ValoreRegistri2(ByVal tipoConn As TipiConnessione, ByVal files() As FileModbus, ByVal startIndex As Integer, ByVal number As Integer, ByVal bytRisposta() As Byte)
         Dim indexCont As Integer
         Dim indexRisposta As Integer = 0
-        Dim indexValore() As Byte
-        ReDim indexValore(1)
 
         Select Case tipoConn
             Case TipiConnessione.ConnTCP, TipiConnessione.ConnUDP

@@ -99,7 +99,7 @@ Namespace Driver
             End If
 
             ' Aggiornamento TAG OPC
-            OPC.UpdateTag(Me.HandleOPC, Me.Valore, 192)
+            OPC.UpdateTag(Me.HandleOPC, Me.Valore, OPC.Quality.Good)
 
           ' With a modem connection and the driver running, a disconnect leaves both the row and
           ' the OPC tag at their previous value and quality.
@@ -118,7 +118,7 @@ Namespace Driver
               Me.SubItems(SubItemsName.Valore.ToString).Text = Me.Valore.ToString
 
               ' Aggiornamento TAG OPC
-              OPC.UpdateTag(Me.HandleOPC, Me.Valore, 8)
+              OPC.UpdateTag(Me.HandleOPC, Me.Valore, OPC.Quality.NotConnected)
 
             End If
 
@@ -128,7 +128,7 @@ Namespace Driver
             Me.SubItems(SubItemsName.Valore.ToString).Text = Me.Valore.ToString
 
             ' Aggiornamento TAG OPC
-            OPC.UpdateTag(Me.HandleOPC, Me.Valore, 0)
+            OPC.UpdateTag(Me.HandleOPC, Me.Valore, OPC.Quality.Bad)
 
           Case modDefinizioni.StatoEnum.Indefinito
 
@@ -136,7 +136,7 @@ Namespace Driver
             Me.SubItems(SubItemsName.Valore.ToString).Text = Me.Valore.ToString
 
             ' Aggiornamento TAG OPC
-            OPC.UpdateTag(Me.HandleOPC, Me.Valore, 64)
+            OPC.UpdateTag(Me.HandleOPC, Me.Valore, OPC.Quality.Uncertain)
 
           Case modDefinizioni.StatoEnum.LastKnowValue
 
@@ -144,7 +144,7 @@ Namespace Driver
             Me.SubItems(SubItemsName.Valore.ToString).Text = Me.Valore.ToString
 
             ' Aggiornamento TAG OPC
-            OPC.UpdateTag(Me.HandleOPC, Me.Valore, 20)
+            OPC.UpdateTag(Me.HandleOPC, Me.Valore, OPC.Quality.LastKnownValue)
 
         End Select
 
@@ -173,7 +173,7 @@ Namespace Driver
 
     Public ReadOnly Property IsWritable() As Boolean
       Get
-        Return (Tipo = 0 OrElse Tipo = 4)
+        Return (Tipo = DriverProtocollo.ProtocolArea.OutputCoil OrElse Tipo = DriverProtocollo.ProtocolArea.OutputRegister)
       End Get
     End Property
 
@@ -607,7 +607,7 @@ Namespace Driver
 
       ' Missing keys fall back to these defaults; a missing name gets "Var" plus a new ID.
       Dim var As New Variabile(ini.LeggiChiave(chName, "Var" & DriverCommon.GetID), _
-                               ini.LeggiChiave(chType, 4), _
+                               ini.LeggiChiave(chType, CInt(DriverProtocollo.ProtocolArea.OutputRegister)), _
                                ini.LeggiChiave(chAddress, 1), _
                                ini.LeggiChiave(chDataType, CInt(DriverProtocollo.ProtocolDataType.TYPE_INT)), _
                                ini.LeggiChiave(chRefreshTime, 1000), _
@@ -633,23 +633,17 @@ Namespace Driver
       Select Case tipodati
 
         Case DriverProtocollo.ProtocolDataType.TYPE_BOOLEAN
-          Dim v As Boolean = CBool(value)
-          Return v.ToString(Globalization.CultureInfo.InvariantCulture)
+          Return CBool(value).ToString(Globalization.CultureInfo.InvariantCulture)
         Case DriverProtocollo.ProtocolDataType.TYPE_UINT
-          Dim v As UInt16 = CType(value, UInt16)
-          Return v.ToString(Globalization.CultureInfo.InvariantCulture)
+          Return CType(value, UInt16).ToString(Globalization.CultureInfo.InvariantCulture)
         Case DriverProtocollo.ProtocolDataType.TYPE_LONG
-          Dim v As Int32 = CInt(value)
-          Return v.ToString(Globalization.CultureInfo.InvariantCulture)
+          Return CInt(value).ToString(Globalization.CultureInfo.InvariantCulture)
         Case DriverProtocollo.ProtocolDataType.TYPE_ULONG
-          Dim v As UInt32 = CUInt(value)
-          Return v.ToString(Globalization.CultureInfo.InvariantCulture)
+          Return CUInt(value).ToString(Globalization.CultureInfo.InvariantCulture)
         Case DriverProtocollo.ProtocolDataType.TYPE_REAL
-          Dim v As Single = CSng(value)
-          Return v.ToString(Globalization.CultureInfo.InvariantCulture)
+          Return CSng(value).ToString(Globalization.CultureInfo.InvariantCulture)
         Case DriverProtocollo.ProtocolDataType.TYPE_DOUBLE
-          Dim v As Double = CDbl(value)
-          Return v.ToString(Globalization.CultureInfo.InvariantCulture)
+          Return CDbl(value).ToString(Globalization.CultureInfo.InvariantCulture)
         Case DriverProtocollo.ProtocolDataType.TYPE_INT
           Return CType(value, Int16).ToString(Globalization.CultureInfo.InvariantCulture)
         ' Unlisted types are formatted as Int16, like TYPE_INT.
@@ -662,26 +656,25 @@ Namespace Driver
 
     Public Shared Function GetBadValue(ByVal tipodati As DriverProtocollo.ProtocolDataType, ByVal valueStr As String) As Object
 
-      Dim valueTemp As String = valueStr
       Try
         Select Case tipodati
 
           ' CBool accepts "True"/"False" and numeric text.
           Case DriverProtocollo.ProtocolDataType.TYPE_BOOLEAN
-            Return CBool(valueTemp)
+            Return CBool(valueStr)
           Case DriverProtocollo.ProtocolDataType.TYPE_UINT
-            Return UInt16.Parse(valueTemp, System.Globalization.CultureInfo.InvariantCulture)
+            Return UInt16.Parse(valueStr, System.Globalization.CultureInfo.InvariantCulture)
           Case DriverProtocollo.ProtocolDataType.TYPE_LONG
-            Return Int32.Parse(valueTemp, System.Globalization.CultureInfo.InvariantCulture)
+            Return Int32.Parse(valueStr, System.Globalization.CultureInfo.InvariantCulture)
           Case DriverProtocollo.ProtocolDataType.TYPE_ULONG
-            Return UInt32.Parse(valueTemp, System.Globalization.CultureInfo.InvariantCulture)
+            Return UInt32.Parse(valueStr, System.Globalization.CultureInfo.InvariantCulture)
           Case DriverProtocollo.ProtocolDataType.TYPE_REAL
             ' Parsing allows thousands separators, so "3,5" reads as 35, not 3.5.
-            Return Single.Parse(valueTemp, System.Globalization.CultureInfo.InvariantCulture)
+            Return Single.Parse(valueStr, System.Globalization.CultureInfo.InvariantCulture)
           Case DriverProtocollo.ProtocolDataType.TYPE_DOUBLE
-            Return Double.Parse(valueTemp, System.Globalization.CultureInfo.InvariantCulture)
+            Return Double.Parse(valueStr, System.Globalization.CultureInfo.InvariantCulture)
           Case Else
-            Return Int16.Parse(valueTemp, System.Globalization.CultureInfo.InvariantCulture)
+            Return Int16.Parse(valueStr, System.Globalization.CultureInfo.InvariantCulture)
 
         End Select
 

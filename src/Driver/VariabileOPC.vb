@@ -54,7 +54,7 @@ Namespace Driver
         ' stored. Quality is always 192.
         mValue = value
         ' Aggiornamento TAG OPC
-        If HandleOPC > 0 Then OPC.UpdateTag(HandleOPC, Me.Value, 192)
+        If HandleOPC > 0 Then OPC.UpdateTag(HandleOPC, Me.Value, OPC.Quality.Good)
       End Set
     End Property
 
