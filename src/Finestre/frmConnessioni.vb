@@ -109,7 +109,7 @@ Public Class frmConnessioni
 
     Private Sub cmbTipoConnessione_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbTipoConnessione.SelectedIndexChanged
         ' Index 2 of the type list is the serial link; every other type uses the network panel.
-        pnlCOM.Visible = cmbTipoConnessione.SelectedIndex = 2
+        pnlCOM.Visible = cmbTipoConnessione.SelectedIndex = TipiConnessione.ConnCOM
         lblPortaCOM.Visible = pnlCOM.Visible
         cmbPortaCOM.Visible = pnlCOM.Visible
         pnlEthernet.Visible = Not pnlCOM.Visible
@@ -213,7 +213,7 @@ Public Class frmConnessioni
     End Sub
 
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
-        If cmbTipoConnessione.SelectedIndex = 2 Then
+        If cmbTipoConnessione.SelectedIndex = TipiConnessione.ConnCOM Then
             HTMLHelp.VisualizzaTopic("ConnessioniR.htm", Nothing)
         Else
             HTMLHelp.VisualizzaTopic("Connessioni.htm", Nothing)

@@ -69,15 +69,15 @@ Namespace Finestre
                 mNuova = mDispositivo Is Nothing
             Else 'Variabile esistente
                 With mDispositivo
-                    Dim mvar As Variabile
-                    Dim mName As Boolean = (txtNome.Text <> .Nome)
+                    Dim var As Variabile
+                    Dim nomeCambiato As Boolean = (txtNome.Text <> .Nome)
 
                     ' The OPC items are removed while the device still has its old name and
                     ' re-added after the rename. Reversing the order would register the items
                     ' under the stale path.
-                    If mName Then
-                        For Each mvar In mDispositivo.Variabili.Values
-                            OPC.RemoveOPCItem(mvar)
+                    If nomeCambiato Then
+                        For Each var In mDispositivo.Variabili.Values
+                            OPC.RemoveOPCItem(var)
                         Next
                     End If
 
@@ -94,10 +94,10 @@ Namespace Finestre
                     ' field.
                     applicaDriverAvviato()
 
-                    If mName Then
-                        For Each mvar In mDispositivo.Variabili.Values
+                    If nomeCambiato Then
+                        For Each var In mDispositivo.Variabili.Values
                             ' The item path is connection.device.variable, e.g. "Conn1.Dev2.Var3".
-                            OPC.AddOPCItem(mvar, mDispositivo.Connessione.Nome + "." + mDispositivo.Nome + "." + mvar.Nome)
+                            OPC.AddOPCItem(var, mDispositivo.Connessione.Nome + "." + mDispositivo.Nome + "." + var.Nome)
                         Next
                     End If
                 End With
@@ -156,7 +156,7 @@ Namespace Finestre
             If mNuova Then
                 cancella()
             Else
-                varToFrm()
+                dispToFrm()
             End If
 
             txtNome.Focus()
@@ -267,7 +267,7 @@ Namespace Finestre
 
             Return d
         End Function
-        Private Sub varToFrm()
+        Private Sub dispToFrm()
             With mDispositivo
                 txtNome.Text = .Nome
                 txtDescrizione.Text = .Descrizione

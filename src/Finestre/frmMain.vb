@@ -52,15 +52,15 @@ Public Class frmMain
     Next
     ' Caps the menu at nine entries so the number before the path stays a single digit, which
     ' Substring(2) and Substring(3) depend on.
-    If col.Count = 10 Then
-      RemoveHandler col(9).Click, mEventHandlerFileRecenti
-      col.RemoveAt(9)
+    If col.Count = MAX_FILE_RECENTI + 1 Then
+      RemoveHandler col(MAX_FILE_RECENTI).Click, mEventHandlerFileRecenti
+      col.RemoveAt(MAX_FILE_RECENTI)
     End If
   End Sub
 
   Private Sub msFileRecentiClick(ByVal sender As Object, ByVal e As EventArgs)
     If modMain.IsModificato Then
-      Select Case MsgBox(Testi.TestiComuni.ProgettoModificato, MsgBoxStyle.Information Or MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore)
+      Select Case MsgBox(Testi.TestiComuni.ProgettoModificato, MsgBoxStyle.Information Or MsgBoxStyle.YesNoCancel)
         Case MsgBoxResult.Cancel : Exit Sub
         Case MsgBoxResult.Yes : msFileSalva_Click(Nothing, Nothing)
         Case MsgBoxResult.No : modMain.ResetModificato()
@@ -373,7 +373,7 @@ Public Class frmMain
 
   Private Sub fileNuovo()
     If modMain.IsModificato Then
-      Select Case MsgBox(My.Resources.TestiCommon.strModifiche, MsgBoxStyle.Information Or MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore, My.Resources.TestiCommon.strModifiche2)
+      Select Case MsgBox(My.Resources.TestiCommon.strModifiche, MsgBoxStyle.Information Or MsgBoxStyle.YesNoCancel, My.Resources.TestiCommon.strModifiche2)
         Case MsgBoxResult.Cancel : Exit Sub
         Case MsgBoxResult.Yes : msFileSalva_Click(Nothing, Nothing)
       End Select
@@ -386,7 +386,7 @@ Public Class frmMain
 
   Private Sub fileApri(ByVal f As String)
     If modMain.IsModificato Then
-      Select Case MsgBox(My.Resources.TestiCommon.strModifiche, MsgBoxStyle.Information Or MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore, My.Resources.TestiCommon.strModifiche2)
+      Select Case MsgBox(My.Resources.TestiCommon.strModifiche, MsgBoxStyle.Information Or MsgBoxStyle.YesNoCancel, My.Resources.TestiCommon.strModifiche2)
         Case MsgBoxResult.Cancel : Exit Sub
         Case MsgBoxResult.Yes : msFileSalva_Click(Nothing, Nothing)
       End Select
@@ -731,9 +731,6 @@ Public Class frmMain
     Me.ActiveControl = lvVariabili
     If lvVariabili.Items.Count = 0 Then Exit Sub
     If e.Button = Windows.Forms.MouseButtons.Right Then
-      Dim pt As Point
-      pt.X = e.X
-      pt.Y = e.Y
       Dim it As ListViewItem = lvVariabili.GetItemAt(e.X, e.Y)
       If it IsNot Nothing Then
         ' A right click on an item outside the selection replaces the selection. On an item
@@ -1019,7 +1016,7 @@ Public Class frmMain
     If mInUscita Then Exit Sub
     If modMain.IsModificato Then
       Select Case MsgBox(My.Resources.TestiCommon.strModifiche, _
-                         MsgBoxStyle.Information Or MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore, _
+                         MsgBoxStyle.Information Or MsgBoxStyle.YesNoCancel, _
                          My.Resources.TestiCommon.strModifiche2)
         Case MsgBoxResult.Cancel : e.Cancel = True : Exit Sub
         Case MsgBoxResult.Yes : msFileSalva_Click(Nothing, Nothing)
@@ -1091,7 +1088,7 @@ Public Class frmMain
     If modMain.Chiusura Then
       ' Chiusura is still set, so the user decides whether to exit anyway. On No the form stays
       ' open and the flag is cleared.
-      If MsgBox(My.Resources.TestiCommon.strOPC1, MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.YesNo, My.Resources.TestiCommon.strOPCServer3) = vbYes Then
+      If MsgBox(My.Resources.TestiCommon.strOPC1, MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, My.Resources.TestiCommon.strOPCServer3) = vbYes Then
         esci()
       End If
       modMain.Chiusura = False
@@ -1121,9 +1118,9 @@ Public Class frmMain
         .LoadFile()
         'lettura sezione  GENERAL
 
-        .Sezione = "General"
-        Dim nome As String = ini.LeggiChiave("AppName", String.Empty)
-        Dim versione As String = ini.LeggiChiave("Version", String.Empty)
+        .Sezione = sezGeneral
+        Dim nome As String = ini.LeggiChiave(chNomeApp, String.Empty)
+        Dim versione As String = ini.LeggiChiave(chVersione, String.Empty)
         If nome = String.Empty OrElse versione = String.Empty Then
           Throw New Exception(My.Resources.TestiCommon.ErrorReadFile)
         End If
@@ -1131,7 +1128,6 @@ Public Class frmMain
 
         Dim majorNew As Integer
         Dim minorNew As Integer
-        Dim numDisp As Integer
         Dim ss() As String
         Try
           ' Version must be "major.minor" or longer. A missing or non-numeric part makes the file
@@ -1165,9 +1161,8 @@ Public Class frmMain
 
         Driver.modConnessioni.OpzioniProgetto = ProjectOptions.ReadFromIni(ini)
 
-        numDisp = 0
         'lettura numDriver
-        For i = 0 To .LeggiChiave("NumConn", 0) - 1
+        For i = 0 To .LeggiChiave(chNumConn, 0) - 1
           ' BeginUpdate and EndUpdate pair up once per connection. An exception between them goes
           ' to the Catch below, which ends the update.
           tvw.BeginUpdate()
@@ -1176,12 +1171,12 @@ Public Class frmMain
           modConnessioni.AggiungiConnessione(conn)
 
           'lettura strutture dispositivi
-          For ii = 0 To .LeggiChiave("NumDisp", 0) - 1
+          For ii = 0 To .LeggiChiave(chNumDisp, 0) - 1
             dev = Dispositivo.ReadFromIni(ini, i, ii)
             conn.AggiungiDispositivo(dev)
 
             'lettura strutture variabili
-            For iii = 0 To .LeggiChiave("NumVar", 0) - 1
+            For iii = 0 To .LeggiChiave(chNumVar, 0) - 1
               var = Variabile.ReadFromIni(ini, i, ii, iii)
               dev.AggiungiVariabile(var)
             Next
@@ -1224,16 +1219,16 @@ Public Class frmMain
         ' The INI is emptied first, so connections deleted since the last save leave no sections
         ' behind.
         .CancellaTutto()
-        .Sezione = "General"
+        .Sezione = sezGeneral
         ' Version and AppName are the keys leggiFileConfigurazione checks before reading anything
         ' else.
-        .ScriviChiave("Version", Configurazione.App.Versione)
-        .ScriviChiave("AppName", Configurazione.App.Nome)
+        .ScriviChiave(chVersione, Configurazione.App.Versione)
+        .ScriviChiave(chNomeApp, Configurazione.App.Nome)
 
         Driver.modConnessioni.OpzioniProgetto.WriteToIni(ini)
 
         'scrittura strutture connessioni
-        .ScriviChiave("NumConn", Driver.modConnessioni.Connessioni.Count)
+        .ScriviChiave(chNumConn, Driver.modConnessioni.Connessioni.Count)
         For i = 0 To Driver.modConnessioni.Connessioni.Count - 1
           ' The index i is the same one Connessione.ReadFromIni receives when the file is loaded
           ' again.

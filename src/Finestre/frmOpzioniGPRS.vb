@@ -97,7 +97,7 @@ Public Class frmOpzioniGPRS
         mIsOK = ok
         cmdOK.Enabled = ok
         ' Apply is enabled only when every field is valid and there are unsaved edits.
-        btnApplica.Enabled = If(ok = False, False, val)
+        btnApplica.Enabled = ok AndAlso val
     End Sub
 
     Private Sub btnCartellaDownload_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCartellaDownload.Click

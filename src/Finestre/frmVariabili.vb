@@ -68,7 +68,7 @@ Public Class frmVariabili
     End Sub
 
     Private Sub applica()
-        Dim prevVar As Variabile
+        Dim nuovaVar As Variabile
 
         ' While the driver is running, only refresh time, active flag and description change, and
         ' they are written onto the existing object in place. Name, address, area and data type
@@ -81,7 +81,7 @@ Public Class frmVariabili
             ' variable stores it in that type's format.
             Me.txtBadValue.Text = Variabile.GetBadValueString(tipo, Variabile.GetBadValue(tipo, txtBadValue.Text))
 
-            prevVar = getNewVar()
+            nuovaVar = getNewVar()
 
             ' An edit removes the old entry and its OPC item before the replacement is added, so
             ' keeping the same name does not clash with the old key.
@@ -90,7 +90,7 @@ Public Class frmVariabili
                 OPC.RemoveOPCItem(mVariabile)
             End If
 
-            mVariabile = prevVar
+            mVariabile = nuovaVar
             mDispositivo.AggiungiVariabile(mVariabile)
 
             ' From now on the dialog edits the variable just added, so a second Apply replaces it
@@ -146,7 +146,7 @@ Public Class frmVariabili
 
         If mNuova Then
             cancella()
-            cmbTipo.SelectedValue = 4
+            cmbTipo.SelectedValue = CInt(DriverProtocollo.ProtocolArea.OutputRegister)
         Else
             varToFrm()
         End If
@@ -205,15 +205,14 @@ Public Class frmVariabili
         Dim tipoDati As DriverProtocollo.ProtocolDataType = CInt(cmbTipoDati.SelectedValue)
 
         mTipoDato = Config.Definition.TipoDati.FindByIDTipoDatiIDAreaIDTipoPLC( _
-                                                CInt(tipoDati), mArea, 0)
+                                                tipoDati, mArea, 0)
 
         Me.txtIndirizzo.MinValue = mTipoDato.MinAddress.ToString()
         Me.txtIndirizzo.MaxValue = mTipoDato.MaxAddress.ToString()
         TT.SetToolTip(txtIndirizzo, ValAmmessi & mTipoDato.MinAddress & "-" & mTipoDato.MaxAddress)
 
         ' Re-encodes the fallback value for the new data type.
-        Dim badVal As System.Object = Variabile.GetBadValue(tipoDati, txtBadValue.Text)
-        txtBadValue.Text = Variabile.GetBadValueString(tipoDati, badVal)
+        txtBadValue.Text = Variabile.GetBadValueString(tipoDati, Variabile.GetBadValue(tipoDati, txtBadValue.Text))
         ' Address limits just changed, so the address is validated again.
         EventiValidating(txtIndirizzo, Nothing)
     End Sub
@@ -324,7 +323,7 @@ Public Class frmVariabili
         Me.mIsOK = ok
         btnOK.Enabled = ok
         ' OK needs only valid input. Apply also needs a pending change.
-        btnApplica.Enabled = If(Not ok, False, val)
+        btnApplica.Enabled = ok AndAlso val
     End Sub
 
 #End Region
