@@ -37,9 +37,7 @@ Public Class Configuration
 
 	Private Function getResourceStream(ByVal nome As String) As IO.Stream
 		Dim myAssembly As Reflection.Assembly = Reflection.Assembly.GetEntryAssembly()
-		Dim myType As String = Me.GetType().Namespace
-		Dim myStream As IO.Stream = myAssembly.GetManifestResourceStream(myType + "." + nome)
-		Return myStream
+		Return myAssembly.GetManifestResourceStream(Me.GetType().Namespace + "." + nome)
 	End Function
 
 	''' <summary>
@@ -145,19 +143,19 @@ Public Class Configuration
 		End If
 	End Function
 
-	Public Function GetErrorCode(ByVal protocol As Integer, ByVal i As Integer, ByVal j As Integer) As String
+	Public Function GetErrorCode(ByVal protocol As Integer, ByVal mainCode As Integer, ByVal subCode As Integer) As String
 		Dim row As DefinitionDS.MainCodesRow
 		Dim sub_row As DefinitionDS.SubCodesRow
 
 		' The key order differs between the two lookups: MainCodes takes the code then the
 		' protocol, while SubCodes takes the protocol first.
-		row = mDefinition.MainCodes.FindByMainCodeProtocol(i, protocol)
+		row = mDefinition.MainCodes.FindByMainCodeProtocol(mainCode, protocol)
 		If row Is Nothing Then
 			'Ritorna l'eccezione sconosciuta
 			Return "Undefined error"
 		End If
 
-		sub_row = mDefinition.SubCodes.FindByProtocolMainCodeSubCode(protocol, i, j)
+		sub_row = mDefinition.SubCodes.FindByProtocolMainCodeSubCode(protocol, mainCode, subCode)
 		' An unknown sub code falls back to the main text alone, "X" instead of "X - Y".
 		If sub_row Is Nothing Then
 			Return row.Errors

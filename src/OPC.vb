@@ -258,17 +258,14 @@ Module OPC
 #End Region
 
     Public Sub OPC_Init(ByVal OPCServerRate As Integer)
-        Dim ser As Integer
-        Dim azienda As String
 
         If OPCServerRate < OPCServerRateMin Then OPCServerRate = OPCServerRateMin
         If OPCServerRate > OPCServerRateMax Then OPCServerRate = OPCServerRateMax
 
         mOPCServerRate = OPCServerRate
 
-        azienda = Configurazione.App.Azienda
-        SetVendorInfo(azienda)
-        ser = InitWTOPCsvr(Configurazione.App.GUID.ToByteArray()(0), OPCServerRate)
+        SetVendorInfo(Configurazione.App.Azienda)
+        InitWTOPCsvr(Configurazione.App.GUID.ToByteArray()(0), OPCServerRate)
 
         EnableWriteNotification(WriteCallbackPtr, True)
         EnableDisconnectNotification(DisconnectCallbackPtr)
@@ -337,16 +334,16 @@ Module OPC
 
     Public Sub ClearOPCCollection()
         Dim i As Integer
-        Dim v1 As Driver.Variabile
-        Dim v2 As Driver.VariabileOPC
+        Dim var As Driver.Variabile
+        Dim varOPC As Driver.VariabileOPC
 
         For i = mOPCItemsCollection.Count To 1 Step -1
-            v1 = TryCast(mOPCItemsCollection.Item(i), Driver.Variabile)
-            If v1 IsNot Nothing Then
-                RemoveOPCItem(v1)
+            var = TryCast(mOPCItemsCollection.Item(i), Driver.Variabile)
+            If var IsNot Nothing Then
+                RemoveOPCItem(var)
             Else
-                v2 = TryCast(mOPCItemsCollection.Item(i), Driver.VariabileOPC)
-                If v2 IsNot Nothing Then RemoveOPCItem(v2)
+                varOPC = TryCast(mOPCItemsCollection.Item(i), Driver.VariabileOPC)
+                If varOPC IsNot Nothing Then RemoveOPCItem(varOPC)
             End If
         Next
         ' Items whose tag was never created (handle 0 or less) are not removed above.

@@ -161,9 +161,9 @@ Module modMain
 	'Main dell'applicazione
 	Sub Main()
 		Try
-			Dim mApp As New My.MyApp
+			Dim applicazione As New My.MyApp
 
-			mApp.Run(Environment.GetCommandLineArgs)
+			applicazione.Run(Environment.GetCommandLineArgs)
 
 		Catch ex As Exception
 			' Logger is Nothing when the failure happens before Init.

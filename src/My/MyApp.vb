@@ -21,13 +21,11 @@ Namespace My
         End Sub
 
         Protected Overrides Function OnInitialize(ByVal commandLineArgs As System.Collections.ObjectModel.ReadOnlyCollection(Of String)) As Boolean
-            Dim sos As Boolean = MyBase.OnInitialize(commandLineArgs)
-
-            Return sos
+            Return MyBase.OnInitialize(commandLineArgs)
         End Function
 
         Protected Overrides Sub OnCreateMainForm()
-            MainForm = CType(FormMain, Form)
+            MainForm = FormMain
         End Sub
 
         <Global.System.Diagnostics.DebuggerStepThrough()>

@@ -21,7 +21,7 @@ Namespace My.Resources
         Friend Shared ReadOnly Property InternalSyncObject() As Object
 
             Get
-                If (OBJECT.ReferenceEquals(_internalSyncObject, Nothing)) Then
+                If (Object.ReferenceEquals(_internalSyncObject, Nothing)) Then
                     Dim objNew As New Object
                     System.Threading.Interlocked.CompareExchange(_internalSyncObject, objNew, Nothing)
                 End If
@@ -36,15 +36,12 @@ Namespace My.Resources
         Friend Shared ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
             Get
                 If Object.ReferenceEquals(resourceMan, Nothing) Then
-                    Threading.Monitor.Enter(InternalSyncObject)
-                    Try
+                    SyncLock InternalSyncObject
                         If Object.ReferenceEquals(resourceMan, Nothing) Then
                             Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("Landador.TestiCommon", GetType(TestiCommon).Assembly)
                             Global.System.Threading.Interlocked.Exchange(resourceMan, temp)
                         End If
-                    Finally
-                        Threading.Monitor.Exit(InternalSyncObject)
-                    End Try
+                    End SyncLock
                 End If
                 Return resourceMan
             End Get
