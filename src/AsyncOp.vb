@@ -113,11 +113,9 @@ Public Class AsyncOp
         Try
             Try
                 mFtp.Login()
-                Dim files As FileInfoFTP()
                 ' The server applies its own wildcard rules, so the extension is checked again
                 ' below, ignoring case.
-                files = mFtp.GetList("*.ip")
-                For Each file As FileInfoFTP In files
+                For Each file As FileInfoFTP In mFtp.GetList("*.ip")
                     With file
                         If Not .IsDirectory Then
                             If .Name.ToLower().EndsWith(".ip") Then

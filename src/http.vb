@@ -124,12 +124,8 @@ Public Class Http
     ''' </summary>
     Public Function DownloadAppVer() As String
 
-        Dim sURL As String
-
-        sURL = APP_VER_URL
-
         Try
-            Return convertStreamToString(getHttpStream(sURL))
+            Return convertStreamToString(getHttpStream(APP_VER_URL))
 
         Catch ex As Exception
             ' Every failure reaches the caller as a plain Exception that keeps only the message,
@@ -144,7 +140,7 @@ Public Class Http
         ' risultato del comando sw_getAppVer
         Select Case mOperazione
             Case Operazione.DownloadAppVer
-                OnCommand(CStr(mCommandResult))
+                OnCommand(mCommandResult)
 
         End Select
 
@@ -167,7 +163,7 @@ Public Class Http
             ' dialog has no window any more (Mono), and throwing on this thread would end the
             ' program: nobody is left to receive the result.
             Try
-                Target.BeginInvoke(CType(CommandCompletedEvent, [Delegate]), args)
+                Target.BeginInvoke(CommandCompletedEvent, args)
             Catch ex As InvalidOperationException
             End Try
         End If
@@ -181,7 +177,7 @@ Public Class Http
             Dim args(1) As Object
             args(0) = Me
             args(1) = e
-            Target.BeginInvoke(CType(OperationCompletedEvent, [Delegate]), args)
+            Target.BeginInvoke(OperationCompletedEvent, args)
         End If
     End Sub
 
@@ -279,8 +275,7 @@ Public Class Http
             .Method = "GET"
             ' The timeout is in milliseconds, so the default 10000 gives 10 s.
             .Timeout = mTimeout
-            Dim cred As New System.Net.NetworkCredential(mUser, mPassword)
-            .Credentials = cred
+            .Credentials = New System.Net.NetworkCredential(mUser, mPassword)
         End With
 
         Try

@@ -50,7 +50,7 @@ Namespace DriverIO
 
 		Public Sub Open(ByVal port As Integer, ByVal baud As Integer, ByVal dataBits As Integer, ByVal stopBits As StopBitEnum, ByVal parity As ParityEnum)
 			Dim sb As System.IO.Ports.StopBits = If(stopBits = StopBitEnum.Two, System.IO.Ports.StopBits.Two, System.IO.Ports.StopBits.One)
-			Dim sp As New SerialPort(portName(port), baud, CType(CInt(parity), System.IO.Ports.Parity), dataBits, sb)
+			Dim sp As New SerialPort(portName(port), baud, CType(parity, System.IO.Ports.Parity), dataBits, sb)
 			sp.Open()
 			mPort = sp
 		End Sub

@@ -37,7 +37,7 @@ Namespace RegularExpressions
 				Case Patterns.NumeroIntero
 					Return "^((-?[0-9]+))$"
 				Case Patterns.IpHostNameType
-					Return "^(((" & mByteIp & "\.){3}" & mByteIp & ")|(\\\\[a-zA-Z]\w*\\[a-zA-Z]\w*|[a-zA-Z]\w*))$"
+					Return "^((" & mIp & ")|(\\\\[a-zA-Z]\w*\\[a-zA-Z]\w*|[a-zA-Z]\w*))$"
 				Case Patterns.ipNoMask, Patterns.HostNamePattern
 					Return "^" & mIp & "$"
 				Case Else

@@ -70,8 +70,8 @@ Public Class ApplicationUpdate : Inherits UserSettingsBase
         MyBase.New(False)
     End Sub
 
-    Public Sub New([file] As String)
-        MyBase.New([file], False)
+    Public Sub New(file As String)
+        MyBase.New(file, False)
     End Sub
 End Class
 End Namespace
