@@ -82,7 +82,7 @@ Public Class EditingTests
 	End Function
 #End Region
 
-#Region "I lavori"
+#Region "Modifiche e opzioni"
 	<Fact>
 	Public Sub ConnectionsOfEachKindAreAddedAndEditedThroughTheirDialog()
 		p.Nuovo()

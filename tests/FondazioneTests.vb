@@ -2,7 +2,8 @@ Imports System.IO
 Imports Landador.Configurazione
 
 ''' <summary>
-''' The rules of the library foundation, through the first commit's own callers.
+''' The program's library classes called without the window: project options, INI files, the update
+''' file, settings, error codes, data types, the registration key, Base32, the Modbus CRC and swaps.
 ''' </summary>
 Public Class FondazioneTests
 

@@ -16,7 +16,7 @@ Public Class SerialeTests
 		p = programma
 	End Sub
 
-#Region " Jobs "
+#Region " Polling "
 	<Fact>
 	Public Sub ASerialConnectionPollsTheDeviceInRtu()
 		p.Nuovo()
