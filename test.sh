@@ -8,8 +8,11 @@ runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tool
 cd tests/bin/Release/net48
 # The tests start the program: its settings go to a folder of their own, its OPC clients to a
 # port of their own, and its single-instance pipe to a temporary folder of its own, so that a
-# program running beside the tests is not taken for the first instance.
+# program running beside the tests is not taken for the first instance. Mono keeps its per-user
+# state (the file dialog's last folder, recent files) in HOME, so the run gets a HOME of its own,
+# made after the runner's path was taken from the real one.
 export XDG_CONFIG_HOME=$(mktemp -d) WTOPCSVR_PORT=${WTOPCSVR_PORT:-$((20000 + RANDOM % 20000))}
 export TMPDIR=$(mktemp -d)
+export HOME=$(mktemp -d)
 # The serial tests open socat ptys as COMn here: the pty shim answers their modem-control calls.
 MONO_IOMAP=all xvfb-run -a env LD_PRELOAD="$PWD/libptyshim.so" mono "$runner" Landador.Tests.dll -parallel none -noshadow -appdomains denied "$@"
